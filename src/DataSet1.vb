@@ -1,0 +1,6 @@
+Partial Class DataSet1
+    Partial Class TACTICDataTable
+
+    End Class
+
+End Class

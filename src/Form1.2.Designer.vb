@@ -1,0 +1,52 @@
+Partial Class form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SupportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TranslationsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoteContactToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZIPFilesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FTPUploadToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckPhotosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IEPatchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OthersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsZoom21 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom20 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom19 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom18 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom17 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom16 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom15 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom14 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom13 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom12 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom11 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom10 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom9 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom8 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom6 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoom1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoomMas As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsZoomMenos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLabelProduct As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents DDLPRODUCT As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents chbDragTraffic As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStripStatusLabel4 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents FindAddressToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmUpdateOUTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chbNewTraffic As System.Windows.Forms.CheckBox
+    Friend WithEvents tsmPricing As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel5 As System.Windows.Forms.ToolStripStatusLabel
+End Class

@@ -1,0 +1,18 @@
+Option Explicit On
+Imports DrareDor.JYAG.WebControlInWinforms
+Imports System.Deployment.Application
+Imports DrareDor.SellarixModule
+Imports ZedGraph
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Printing
+Imports Excel = Microsoft.Office.Interop.Excel
+
+Partial Public Class form1
+    Inherits System.Windows.Forms.Form
+    Implements DrareDor.JYAG.WebControlInWinforms.IMapControlInteractable
+
+#Region "Declarations"
+
+#End Region
+
+End Class

@@ -1,0 +1,55 @@
+Imports Microsoft.Office.Interop
+
+''' <summary>
+''' Builds the presentation when the form loads, saves it to a fixed path and closes PowerPoint, all
+''' before the form is shown.
+''' </summary>
+Public Class FrmPowerpoint
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim ppApp As New PowerPoint.ApplicationClass   'initiate the objects
+        Dim ppDemoSlides(30) As PowerPoint.Slide
+        Dim ppDemoPath As String = "c:/MyPP/MyPPt.ppt"
+
+        Dim ppDemoPresentation As PowerPoint.Presentation
+        ppDemoPresentation = ppApp.Presentations.Add(Microsoft.Office.Core.MsoTriState.msoCTrue)
+        Dim Tabla_Demo = BD.queryDataTable("Select * From OUTL Where P1_BR_NAME = 'TERPEL' and Region <>'RM' ")
+        Dim ppSlide As PowerPoint.Slide
+        ' Reads Tabla_Demo.Rows(0) to Rows(2), so fewer than three rows makes Rows(i) throw.
+        For i As Integer = 0 To 2
+            ppSlide = ppDemoPresentation.Slides.Add(i, PowerPoint.PpSlideLayout.ppLayoutBlank)
+            Dim myText As String = Tabla_Demo.Rows(i)("OUTL_ID") & " - " & Tabla_Demo.Rows(i)("ADDRESS_PRIMARY") & " - " & Tabla_Demo.Rows(i)("SUBURB") & " - " & Tabla_Demo.Rows(i)("Region")
+            ppSlide.Shapes.Title.TextFrame.TextRange.Text = "ID Name Address Comuna and region"
+            ppSlide.Shapes.Paste()
+            Tabla_Demo = BD.queryDataTable("Select EDS en la table de Areas excepto por mi mismo")
+            ppSlide = ppDemoPresentation.Slides.AddTable(5, 2, 50, 100, 300)
+            Dim tbl As PowerPoint.Table
+            tbl = ppDemoPresentation.Slides.Table
+            Dim shp As Object = ppDemoPresentation.Slides.Table
+            shp.Cell(1, 1).Shape.TextFrame.TextRange.Text = Tabla_Demo.Columns(0).ColumnName
+            shp.Cell(1, 2).Shape.TextFrame.TextRange.Text = Tabla_Demo.Columns(1).ColumnName
+            shp.ApplyStyle("{B301B821-A1FF-4177-AEE7-76D212191A09}", False)
+            ' Row 1 holds the column names, so data starts at row 2, and PowerPoint cells count
+            ' from 1; for example, j=0, k=0 fills Cell(2,1).
+            For j As Integer = 0 To Tabla_Demo.Rows.Count - 1
+                For k As Integer = 0 To Tabla_Demo.Columns.Count - 1
+                    shp.Cell(2 + j, 1 + k).Shape.TextFrame.TextRange.Text = Tabla_Demo.Rows(j)(k)
+                Next
+            Next
+
+            shp = Nothing
+            tbl = Nothing
+
+        Next
+        ppApp.Presentations(1).SaveAs("c:/MyPP/MyPPt.ppt", PowerPoint.PpSaveAsFileType.ppSaveAsDefault, Microsoft.Office.Core.MsoTriState.msoTriStateMixed)
+
+        ' Must stay after SaveAs, since quitting closes the unsaved presentation.
+        ppApp.Quit()
+        ppApp = Nothing
+
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+
+    End Sub
+End Class
