@@ -12,7 +12,7 @@ Module BD
 
     Public Sub initialize()
         bdName = "DORVANEX_USERS"
-        SOURCE = "203.0.113.10"
+        SOURCE = My.Settings.Catalogue_Host
         UID = "<DB_USER>"
         PWD = "<DB_PASSWORD>"
         PORT = 3306

@@ -9,22 +9,15 @@ Partial Public Class form1
     Inherits Form
     Implements MISAVEL.WebControlInWinforms.IMapControlInteractable
 
-
-    Private Const SRCCOPY As Int32 = &HCC0020
-
-    Public Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As IntPtr, ByVal x As Int32, ByVal y As Int32, _
-     ByVal nWidth As Int32, ByVal nHeight As Integer, ByVal hSrcDC As IntPtr, ByVal xSrc As Int32, _
-     ByVal ySrc As Int32, ByVal dwRop As Int32) As Int32
-
     Private Sub StartExcelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartExcelToolStripMenuItem.Click
 
         Dim dt As DataTable
 
-        dt = queryDataTable("Select OUTL.* , AREA_ID From OUTL inner join AREAS on (OUTL.OUTL_ID=AREAS.OUTL_ID) Where P1_BR_NAME = 'TERPEL' Order by FIELD(REGION,'XIV','X','IX','VIII','VII','VI' ,'V','IV') asc, OUTL.OUTL_ID")
+        dt = BD.queryDataTable("Select OUTL.* , AREA_ID From OUTL inner join AREAS on (OUTL.OUTL_ID=AREAS.OUTL_ID) Where P1_BR_NAME = 'TERPEL' Order by FIELD(REGION,'XIV','X','IX','VIII','VII','VI' ,'V','IV') asc, OUTL.OUTL_ID")
         ' FIELD ranks regions in the listed order, and a region not in the list gets 0 and sorts
         ' first. Rows must stay grouped by region, because a new sheet starts whenever the region
         ' changes and a region that came back later would get a second sheet with the same name.
-        dt = queryDataTable("Select OUTL.* , AREA_ID From OUTL inner join AREAS on (OUTL.OUTL_ID=AREAS.OUTL_ID) Where AREAS.OUTL_ID = 10938 Or AREAS.OUTL_ID = 10920 Or AREAS.OUTL_ID = 10919 Or AREAS.OUTL_ID = 10917 Or AREAS.OUTL_ID = 10910 Or AREAS.OUTL_ID = 10906 Order by FIELD(REGION,'XIV','X','IX','VIII','VII','VI' ,'V','IV') asc, OUTL.OUTL_ID")
+        dt = BD.queryDataTable("Select OUTL.* , AREA_ID From OUTL inner join AREAS on (OUTL.OUTL_ID=AREAS.OUTL_ID) Where AREAS.OUTL_ID = 10938 Or AREAS.OUTL_ID = 10920 Or AREAS.OUTL_ID = 10919 Or AREAS.OUTL_ID = 10917 Or AREAS.OUTL_ID = 10910 Or AREAS.OUTL_ID = 10906 Order by FIELD(REGION,'XIV','X','IX','VIII','VII','VI' ,'V','IV') asc, OUTL.OUTL_ID")
         Dim sheet As Integer
         Dim xlApp As Microsoft.Office.Interop.Excel.Application
 
@@ -45,7 +38,7 @@ Partial Public Class form1
                 Dim dt_ID_store As DataTable
                 ' The first branch picks the outlet itself and the second picks the other outlets
                 ' in the same area. UNION also drops duplicate rows.
-                dt_ID_store = queryDataTable("" & _
+                dt_ID_store = BD.queryDataTable("" & _
                                              "Select OUTL.OUTL_ID as ID, OUTL.P1_BR_NAME as Marca, OUTL.Address_Primary As Dirección, OUTL.SUBURB as Comuna, OUTL.REGION as Región" & _
                                              " From OUTL inner join AREAS_OUTL on (OUTL.OUTL_ID=AREAS_OUTL.OUTL_ID) " & _
                                              " Where AREAS_OUTL.AREA_ID=" & dt.Rows(J)("Area_ID") & " And OUTL.OUTL_ID=" & dt.Rows(J)("OUTL_ID") & _
@@ -167,9 +160,9 @@ Partial Public Class form1
 
 
         If MODEL = "JPCST" Then
-            outlDt = queryDataTable("Select OUTL.*, LK.Code_name as LK_TYPE_STORE From OUTL left join LK on(LK.BASE_CODE=Type_Business_LK and LK.LK_GRP_NAME = 'TYPE_STORE')")
+            outlDt = BD.queryDataTable("Select OUTL.*, LK.Code_name as LK_TYPE_STORE From OUTL left join LK on(LK.BASE_CODE=Type_Business_LK and LK.LK_GRP_NAME = 'TYPE_STORE')")
         Else
-            outlDt = queryDataTable("Select OUTL.* From OUTL")
+            outlDt = BD.queryDataTable("Select OUTL.* From OUTL")
         End If
 
         ' FileMode.Create overwrites the previous run. The folder setting must end in a path
@@ -238,7 +231,7 @@ Partial Public Class form1
 
             ' Old traffic rows for the area are removed first, so the rows the page script saves
             ' don't stack on earlier ones. The delete stands even if the script fails.
-            QueryDelete("delete from AREAS_FLUJOS where Area_ID=" & AREAS_ID, "")
+            BD.QueryDelete("delete from AREAS_FLUJOS where Area_ID=" & AREAS_ID, "")
 
             ' Only the first slot is filled, and the script gets Nothing as its second argument.
             Dim t_path(1) As Object
@@ -258,7 +251,7 @@ Partial Public Class form1
 
         Dim dt As DataTable
 
-        dt = QueryView("select * from FLUJOS", "")
+        dt = BD.QueryView("select * from FLUJOS", "")
 
         For J As Integer = 0 To dt.Rows.Count - 1
             ' The third argument is 0, and the fourth slot is left Nothing.

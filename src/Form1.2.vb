@@ -1,5 +1,5 @@
 Option Explicit On
-Imports DrareDor.JYAG.WebControlInWinforms
+Imports DrareDor.MISAVEL.WebControlInWinforms
 Imports System.Deployment.Application
 Imports DrareDor.SellarixModule
 Imports ZedGraph
@@ -9,7 +9,7 @@ Imports Excel = Microsoft.Office.Interop.Excel
 
 Partial Public Class form1
     Inherits System.Windows.Forms.Form
-    Implements DrareDor.JYAG.WebControlInWinforms.IMapControlInteractable
+    Implements DrareDor.MISAVEL.WebControlInWinforms.IMapControlInteractable
 
 #Region "Declarations"
 

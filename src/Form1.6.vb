@@ -53,7 +53,7 @@ Partial Public Class form1
     ''' successful call requests the route for row i_address and advances it, so the rows of
     ''' tbCalcRoute are routed one at a time.
     ''' </summary>
-    Sub SaveCalRout(ByVal from As Integer, ByVal OutletTo As Integer, ByVal Dist As Double)
+    Sub SaveCalRout(ByVal from As Integer, ByVal OutletTo As Integer, ByVal Dist As Double) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.SaveCalRout
 
         If Dist = -1 Then
             BD_ACCESS.QueryUpdate("UPDATE CR set GM=" & -1 & " where FR_OUTL_ID= " & from & " and  TO_OUTL_ID=" & OutletTo, "BD.mdb")

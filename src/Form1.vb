@@ -182,7 +182,6 @@ Partial Public Class form1
     Private Last_Lat As Single
     Private Last_Lon As Single
 
-    Private tb As DataTable
 
 
     ''' <summary>

@@ -21,10 +21,10 @@ Public Class FrmPowerpoint
             ppSlide.Shapes.Title.TextFrame.TextRange.Text = "ID Name Address Comuna and region"
             ppSlide.Shapes.Paste()
             Tabla_Demo = BD.queryDataTable("Select EDS en la table de Areas excepto por mi mismo")
-            ppSlide = ppDemoPresentation.Slides.AddTable(5, 2, 50, 100, 300)
+            Dim tableShape = ppSlide.Shapes.AddTable(5, 2, 50, 100, 300)
             Dim tbl As PowerPoint.Table
-            tbl = ppDemoPresentation.Slides.Table
-            Dim shp As Object = ppDemoPresentation.Slides.Table
+            tbl = tableShape.Table
+            Dim shp As Object = tableShape.Table
             shp.Cell(1, 1).Shape.TextFrame.TextRange.Text = Tabla_Demo.Columns(0).ColumnName
             shp.Cell(1, 2).Shape.TextFrame.TextRange.Text = Tabla_Demo.Columns(1).ColumnName
             shp.ApplyStyle("{B301B821-A1FF-4177-AEE7-76D212191A09}", False)

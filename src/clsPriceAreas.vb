@@ -3,11 +3,11 @@ Class clsPriceAreas
 
         Try
 
-            QueryInsert("drop table PZ", "")
+            BD.QueryInsert("drop table PZ", "")
 
-            QueryInsert("CREATE TABLE IF NOT EXISTS `PZ` ( `ID` INT(10) NOT NULL AUTO_INCREMENT, `SO` INT(10) NOT NULL, `Competitor_ID` INT(10) NOT NULL, `Type_Comp` VARCHAR(5) NOT NULL, `CIA_ID` INT(10) NOT NULL, `Ref_Prod` SMALLINT(6) NOT NULL,  `Vol_Change` INT(10) NOT NULL, `Vol_SO_EFFECT` INT(10) NOT NULL, `ZONE_ID` INT(10) NOT NULL, `KC` TINYINT(4) NOT NULL, `ACTIVE` SMALLINT(6) NOT NULL DEFAULT '1', `COMMENTS` VARCHAR(200) NOT NULL DEFAULT '', " & vbTab & "PRIMARY KEY (`ID`) ) COLLATE='utf8_general_ci' ENGINE = MyISAM ROW_FORMAT=DEFAULT", "")
+            BD.QueryInsert("CREATE TABLE IF NOT EXISTS `PZ` ( `ID` INT(10) NOT NULL AUTO_INCREMENT, `SO` INT(10) NOT NULL, `Competitor_ID` INT(10) NOT NULL, `Type_Comp` VARCHAR(5) NOT NULL, `CIA_ID` INT(10) NOT NULL, `Ref_Prod` SMALLINT(6) NOT NULL,  `Vol_Change` INT(10) NOT NULL, `Vol_SO_EFFECT` INT(10) NOT NULL, `ZONE_ID` INT(10) NOT NULL, `KC` TINYINT(4) NOT NULL, `ACTIVE` SMALLINT(6) NOT NULL DEFAULT '1', `COMMENTS` VARCHAR(200) NOT NULL DEFAULT '', " & vbTab & "PRIMARY KEY (`ID`) ) COLLATE='utf8_general_ci' ENGINE = MyISAM ROW_FORMAT=DEFAULT", "")
 
-            Dim Q_Outlets As DataTable = queryDataTable("Select * From OUTL Where P1_BR_NAME='TERPEL' or P1_BR_NAME='ACCEL' And (Type_Of_Operation<5) And (P1_Vol>0)")
+            Dim Q_Outlets As DataTable = BD.queryDataTable("Select * From OUTL Where P1_BR_NAME='TERPEL' or P1_BR_NAME='ACCEL' And (Type_Of_Operation<5) And (P1_Vol>0)")
 
             Dim TBMin_N_KC_SO As DataTable
 
@@ -15,11 +15,11 @@ Class clsPriceAreas
 
                 ' Unlike the queries below, this one keeps the row where SO equals Competitor_ID
                 ' (marked 'SO' later), hence one row more in the limit.
-                QueryInsert("INSERT Into PZ (`SO` ," & vbTab & "`Competitor_ID`, `CIA_ID`, `Ref_Prod`, `Vol_Change`, `Type_Comp` )  Select `SO` , `Competitor_ID`, " & Q_Outlets.Rows(x).Item("OUTL_ID") & ", 1, Vol_Change, 'PRIM' From `GAS_TACTIC_RESULT`  " & _
+                BD.QueryInsert("INSERT Into PZ (`SO` ," & vbTab & "`Competitor_ID`, `CIA_ID`, `Ref_Prod`, `Vol_Change`, `Type_Comp` )  Select `SO` , `Competitor_ID`, " & Q_Outlets.Rows(x).Item("OUTL_ID") & ", 1, Vol_Change, 'PRIM' From `GAS_TACTIC_RESULT`  " & _
                             " Where(SO = " & Q_Outlets.Rows(x).Item("OUTL_ID") & " )" & _
                             " Order By VOL_CHANGE Desc Limit 0," & Min_N_KC + 1, "")
 
-                TBMin_N_KC_SO = queryDataTable("Select `SO` , `Competitor_ID`, " & x & ", 1, Vol_Change From `GAS_TACTIC_RESULT`  " & _
+                TBMin_N_KC_SO = BD.queryDataTable("Select `SO` , `Competitor_ID`, " & x & ", 1, Vol_Change From `GAS_TACTIC_RESULT`  " & _
                             " Where(SO = " & Q_Outlets.Rows(x).Item("OUTL_ID") & " And Vol_Change>" & Min_VOL_Change & " And (SO <> Competitor_ID))" & _
                             " Order By VOL_CHANGE Desc Limit 0," & Min_N_KC)
 
@@ -28,7 +28,7 @@ Class clsPriceAreas
                     For i As Integer = 0 To TBMin_N_KC_SO.Rows.Count - 1
                         ' Adds the top competitors of each strong competitor under the same
                         ' CIA_ID, so a zone also reaches competitors' competitors.
-                        QueryInsert("INSERT Into PZ (`SO` ," & vbTab & "`Competitor_ID`, `CIA_ID`, `Ref_Prod`, `Vol_Change`, `Type_Comp` )  Select `SO` , `Competitor_ID`, " & Q_Outlets.Rows(x).Item("OUTL_ID") & ", 1, Vol_Change, 'SEC' From `GAS_TACTIC_RESULT`  " & _
+                        BD.QueryInsert("INSERT Into PZ (`SO` ," & vbTab & "`Competitor_ID`, `CIA_ID`, `Ref_Prod`, `Vol_Change`, `Type_Comp` )  Select `SO` , `Competitor_ID`, " & Q_Outlets.Rows(x).Item("OUTL_ID") & ", 1, Vol_Change, 'SEC' From `GAS_TACTIC_RESULT`  " & _
                             " Where(SO = " & TBMin_N_KC_SO.Rows(i).Item("Competitor_ID") & " And Vol_Change>" & Min_VOL_Change & " And (SO <> Competitor_ID))" & _
                             " Order By VOL_CHANGE Desc Limit 0," & Min_N_KC, "")
                     Next
@@ -39,7 +39,7 @@ Class clsPriceAreas
 
             ' Pairs every two own outlets that list the same competitor, each outlet also pairing
             ' with itself; these pairs are the edges the zones grow from.
-            Dim TB As DataTable = QueryView("select distinct a.CIA_ID as CIAfrom, b.CIA_ID as CIAto, null as zoneID from PZ as a inner join PZ as b on (a.Competitor_ID=b.Competitor_ID) order by  a.CIA_ID, b.CIA_ID", "")
+            Dim TB As DataTable = BD.QueryView("select distinct a.CIA_ID as CIAfrom, b.CIA_ID as CIAto, null as zoneID from PZ as a inner join PZ as b on (a.Competitor_ID=b.Competitor_ID) order by  a.CIA_ID, b.CIA_ID", "")
             Dim ZONE_ID As Integer = 1
             For i As Integer = 0 To TB.Rows.Count - 1
                 If IsDBNull(TB.Rows(i).Item("zoneID")) And TB.Rows(i).Item("CIAfrom") <> TB.Rows(i).Item("CIAto") Then
@@ -62,7 +62,7 @@ Class clsPriceAreas
                 ' TB is ordered by CIAfrom and the fill gives all rows of one CIAfrom the same
                 ' zone, so one update per outlet is enough.
                 If TB.Rows(r).Item("CIAfrom") <> save_CIA Then
-                    QueryUpdate("update PZ set ZONE_ID=" & TB.Rows(r).Item("zoneID") & " where CIA_ID=" & TB.Rows(r).Item("CIAfrom"), "")
+                    BD.QueryUpdate("update PZ set ZONE_ID=" & TB.Rows(r).Item("zoneID") & " where CIA_ID=" & TB.Rows(r).Item("CIAfrom"), "")
                     save_CIA = TB.Rows(r).Item("CIAfrom")
                 End If
             Next
@@ -70,30 +70,30 @@ Class clsPriceAreas
 
             ' Vol_SO_EFFECT takes the reverse result, where the competitor is the tested outlet
             ' and this outlet the competitor.
-            QueryUpdate("update PZ " & _
+            BD.QueryUpdate("update PZ " & _
                         "Inner Join GAS_TACTIC_RESULT on  " & _
                         "(PZ.Competitor_ID=GAS_TACTIC_RESULT.SO) and (GAS_TACTIC_RESULT.Competitor_ID=PZ.SO) " & _
                         "Set PZ.Vol_SO_EFFECT = GAS_TACTIC_RESULT.VOL_CHANGE " & _
                         " Where Ref_Prod=1;", "")
 
-            QueryUpdate("update PZ " & _
+            BD.QueryUpdate("update PZ " & _
                         " Set PZ.Type_Comp = 'SO' " & _
                         " Where (PZ.SO=PZ.Competitor_ID) and  Ref_Prod=1;", "")
 
-            QueryDelete("delete from ZONES", "")
+            BD.QueryDelete("delete from ZONES", "")
 
 
-            QueryInsert("insert into ZONES(ZONE_ID, Zone_Name) select distinct zone_ID , cast( concat('Zona ', zone_ID) as char) from PZ order by Zone_ID", "")
+            BD.QueryInsert("insert into ZONES(ZONE_ID, Zone_Name) select distinct zone_ID , cast( concat('Zona ', zone_ID) as char) from PZ order by Zone_ID", "")
 
-            QueryDelete("delete from ZONES_COORDINATES", "")
+            BD.QueryDelete("delete from ZONES_COORDINATES", "")
 
             webBrowser1.Document.InvokeScript("PriceZonesClear")
 
 
-            Dim TBzonas As DataTable = QueryView("select distinct zone_ID from PZ order by Zone_ID", "")
+            Dim TBzonas As DataTable = BD.QueryView("select distinct zone_ID from PZ order by Zone_ID", "")
             For z As Integer = 0 To TBzonas.Rows.Count - 1
 
-                TB = QueryView("Select distinct `CIA_ID` as SO, ZONE_ID, `Competitor_ID`, OUTL.Laty_Num, OUTL.LonX_Num  From PZ INNER JOIN OUTL on OUTL.OUTL_ID=PZ.`Competitor_ID` Where ACTIVE=1 and Zone_ID=" & TBzonas.Rows(z).Item("Zone_ID") & " Order by CIA_ID, OUTL.Laty_Num, OUTL.LonX_Num", "")
+                TB = BD.QueryView("Select distinct `CIA_ID` as SO, ZONE_ID, `Competitor_ID`, OUTL.Laty_Num, OUTL.LonX_Num  From PZ INNER JOIN OUTL on OUTL.OUTL_ID=PZ.`Competitor_ID` Where ACTIVE=1 and Zone_ID=" & TBzonas.Rows(z).Item("Zone_ID") & " Order by CIA_ID, OUTL.Laty_Num, OUTL.LonX_Num", "")
                 Dim PARAMETERS(2) As Object
                 Dim CIA As Integer = 0
                 For zz As Integer = 0 To TB.Rows.Count - 1

@@ -8,8 +8,6 @@ Partial Public Class form1
 
 #Region " Variables "
 
-    Private tb As DataTable
-
 #End Region
 
     Private Sub SettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingsToolStripMenuItem.Click
@@ -98,16 +96,16 @@ Partial Public Class form1
 
     Public Function AssemblyXLSfile(ByRef tb As DataTable, ByRef SLibro As String, ByVal sHojaIndex As Integer) As Boolean
         Try
-            Dim excelReader As Excel.IExcelDataReader
+            Dim excelReader As ExcelDataReader2.IExcelDataReader
             Dim stream = File.Open(SLibro, FileMode.Open, FileAccess.Read)
 
             ' A ".xlsx" path ends in "LSX", so it fails this test and falls through to the
             ' four-character test. A path shorter than three characters throws here and is
             ' caught below.
             If SLibro.Substring(SLibro.Length - 3, 3).ToUpper = "XLS" Then
-                excelReader = Excel.ExcelReaderFactory.CreateBinaryReader(stream)
+                excelReader = ExcelDataReader2.ExcelReaderFactory.CreateBinaryReader(stream)
             ElseIf SLibro.Substring(SLibro.Length - 4, 4).ToUpper = "XLSX" Then
-                excelReader = Excel.ExcelReaderFactory.CreateOpenXmlReader(stream)
+                excelReader = ExcelDataReader2.ExcelReaderFactory.CreateOpenXmlReader(stream)
             Else
                 Return False
             End If
@@ -425,19 +423,19 @@ Partial Public Class form1
         f.Show()
     End Sub
 
-    Sub saveLatLonPriceZone(ByVal zone_Id As Integer, ByVal lat As String, ByVal lon As String)
+    Sub saveLatLonPriceZone(ByVal zone_Id As Integer, ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.saveLatLonPriceZone
         BD.QueryInsert("INSERT INTO ZONES_COORDINATES(Lat, Lon, ZONE_ID) values(" & Str(lat) & "," & Str(lon) & "," & zone_Id & ")", "")
     End Sub
 
 
-    Sub saveLatLonPolygoneTAautomat(ByVal area_ID As Integer, ByVal lat As String, ByVal lon As String)
+    Sub saveLatLonPolygoneTAautomat(ByVal area_ID As Integer, ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.saveLatLonPolygoneTAautomat
         BD.QueryInsert("INSERT INTO AREAS_COORDINATES(Lat, Lon, AREA_ID) values(" & Str(lat) & "," & Str(lon) & "," & area_ID & ")", "")
     End Sub
 
 
 #Region "ADRESS DEL OUTLET"
 
-    Public Sub SaveLatLongFromAddress(ByVal outletId As Integer, ByVal lat As String, ByVal lon As String)
+    Public Sub SaveLatLongFromAddress(ByVal outletId As Integer, ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.SaveLatLongFromAddress
         BD.QueryUpdate("update OUTL set LATY_NUM=" & Str(lat) & " , LONX_NUM=" & Str(lon) & " where Outl_ID=" & outletId.ToString(), "")
     End Sub
 

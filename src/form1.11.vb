@@ -14,9 +14,6 @@ Partial Public Class form1
     Inherits System.Windows.Forms.Form
     Implements MISAVEL.WebControlInWinforms.IMapControlInteractable
 
-    Public Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As IntPtr, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
-    Private tb As DataTable
-    Private Const SRCCOPY As Int32 = 13369376
     Private Sub DEMANDA(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim dt_monitor_G_tip As DataTable = BD.QueryView("select * from D where DMD_ID < 200", "")
@@ -146,7 +143,7 @@ Partial Public Class form1
         FillComboBox(cboLabel, BD.QueryView("Select NameID, if(" & Utilities.Language & " = '',english," & Utilities.Language & ") from OUTL_LABEL order by " & Utilities.Language, ""), True, "")
     End Sub
 
-    Public Sub callfunction()
+    Public Sub callfunction() Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.callfunction
 
         Dim args(6) As Object
 
@@ -256,7 +253,7 @@ Partial Public Class form1
         Utilities.webBrowser1.Document.InvokeScript("CenterMap", New Object() {Lat, Lon, 0})
     End Sub
 
-    Public Sub ShowMarkersTree()
+    Public Sub ShowMarkersTree() Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.ShowMarkersTree
         ' The flag is set only while these two calls run.
         DisplayMarkersTree = True
         LoadOUTL()

@@ -401,7 +401,7 @@ Partial Public Class form1
             LoadBoundaries()
             loadBoundryFlag = True
         End If
-        webBrowser1.Document.InvokeScript("tooglePolyBounderies ", New Object() {chbNewOUTL.Checked, Nothing})
+        webBrowser1.Document.InvokeScript("tooglePolyBounderies", New Object() {chbNewOUTL.Checked, Nothing})
         ' Both the boundary layer and the outlet layer follow the same checkbox state.
         webBrowser1.Document.InvokeScript("NewOUTL", New Object() {chbNewOUTL.Checked, Nothing})
     End Sub

@@ -14,8 +14,6 @@ Partial Public Class form1
 
     'Required by the Windows Form Designer
 
-    Dim tb As DataTable
-
     Public Sub CARGAR(ByVal id As Integer, ByVal name As String)
         Try
             Dim COLUMNS(0, 2) As String
@@ -138,7 +136,7 @@ Partial Public Class form1
         frmCreatePricing1 = New frmCreatePricing()
         frmCreatePricing1.Show()
     End Sub
-    Sub TAShowSelected(ByVal selected As String)
+    Sub TAShowSelected(ByVal selected As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.TAShowSelected
         If selected.Length = 0 Then
             Exit Sub
         End If
@@ -148,14 +146,14 @@ Partial Public Class form1
         frm.ini_(selected)
         frm.Show()
     End Sub
-    Sub PriceChartShowSelected(ByVal selected As String)
+    Sub PriceChartShowSelected(ByVal selected As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.PriceChartShowSelected
         If selected.Length = 0 Then 'no da el id porque d click fuera de lugar
             Exit Sub
         End If
         selected = selected.Substring(0, selected.Length - 3)
         frmPriceShowZones1.setSelected(selected)
     End Sub
-    Sub PriceShowSelected(ByVal selected As String, ByVal level As Integer, ByVal myOUTL As String)
+    Sub PriceShowSelected(ByVal selected As String, ByVal level As Integer, ByVal myOUTL As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.PriceShowSelected
         If selected.Length = 0 Then 'no da el id porque d click fuera de lugar
             Exit Sub
         End If
@@ -376,7 +374,7 @@ Partial Public Class form1
         ComboIconOUTL.Text = ListBox1.SelectedItem.ToString
         ListBox1.Visible = False
     End Sub
-    Sub CheckLatLonFromAddress(ByVal OUTL_Id As Integer, ByVal lat As String, ByVal lon As String)
+    Sub CheckLatLonFromAddress(ByVal OUTL_Id As Integer, ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.CheckLatLonFromAddress
         BD.QueryUpdate("update OUTL set LATY_NUM_NEW=" & Str(lat) & " , LONX_NUM_NEW=" & Str(lon) & " where OUTL_ID=" & OUTL_Id.ToString(), "")
         iCheckLatLonFromAddress = iCheckLatLonFromAddress + 1
         If iCheckLatLonFromAddress < tbCheckLatLonFromAddress.Rows.Count Then

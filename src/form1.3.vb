@@ -9,7 +9,7 @@ Imports Microsoft.ReportingServices.RdlExpressions.ExpressionHostObjectModel
 Imports Microsoft.Office.Interop
 
 Imports System.IO
-Imports DrareDor.JYAG.WebControlInWinforms
+Imports DrareDor.MISAVEL.WebControlInWinforms
 
 
 Partial Public Class form1

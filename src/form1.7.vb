@@ -321,7 +321,7 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
         frmOpenForm.topMost = False
         sender.Enabled = False
     End Sub
-    Public Sub OUTL_Run_Action(ByVal OUTL_ID As Integer, ByVal name1 As String)
+    Public Sub OUTL_Run_Action(ByVal OUTL_ID As Integer, ByVal name1 As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.OUTL_Run_Action
         ' This is stored before any form opens, so the id is already in place when the form
         ' starts.
         nSubjectOUTL = OUTL_ID

@@ -7,7 +7,7 @@ Partial Public Class form1
     'Arrays to store all the Flujos ID, Location and Label
 
     'Add New POint when is marked with a click
-    Public Sub addNewPoint(ByVal lat As String, ByVal lon As String)
+    Public Sub addNewPoint(ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.addNewPoint
 
         Dim index As Integer = Me.ComboIconOUTL.SelectedIndex
 
@@ -23,7 +23,7 @@ Partial Public Class form1
     End Sub
 
     'Add New Point when is marked with a click
-    Public Sub addNewPointTraffic(ByVal lat As String, ByVal lon As String)
+    Public Sub addNewPointTraffic(ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.addNewPointTraffic
         Dim oFormTraffic As frmEditTraffic
         Dim data As DataTable
 
@@ -89,7 +89,7 @@ Partial Public Class form1
         chbNewTraffic.Checked = False
     End Sub
 
-    Public Sub addNewPointOUTL(ByVal lat As String, ByVal lon As String)
+    Public Sub addNewPointOUTL(ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.addNewPointOUTL
         If CDbl(lat) = 0 And CDbl(lon) = 0 Then
             Exit Sub
         End If
@@ -98,21 +98,21 @@ Partial Public Class form1
         chbNewOUTL.Checked = False
     End Sub
 
-    Public Sub Save_Flujos_Moved(ByVal Id As Integer, ByVal lat As String, ByVal lon As String)
+    Public Sub Save_Flujos_Moved(ByVal Id As Integer, ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.Save_Flujos_Moved
 
         BD.QueryUpdate("update FLUJOS set LatiY=" & Str(lat) & " , " & _
             "LongX=" & Str(lon) & _
             " where ID=" & Id.ToString, "")
     End Sub
 
-    Public Sub Save_OUTL_Moved(ByVal OUTL_ID As Integer, ByVal lat As String, ByVal lon As String)
+    Public Sub Save_OUTL_Moved(ByVal OUTL_ID As Integer, ByVal lat As String, ByVal lon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.Save_OUTL_Moved
 
         BD.QueryUpdate("update OUTL set LatY_num=" & Str(lat) & " , " & _
                        "Lonx_num=" & Str(lon) & " , Moved=1 where OUTL_ID=" & _
                        OUTL_ID.ToString, "")
     End Sub
 
-    Public Sub Edit_Flujos(ByVal id As Integer)
+    Public Sub Edit_Flujos(ByVal id As Integer) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.Edit_Flujos
         Dim frmTraf As frmEditTraffic
 
         If chbOrderTraffic.Checked Then
@@ -403,7 +403,7 @@ Partial Public Class form1
             args(0) = 0
             webBrowser1.Document.InvokeScript("clearOverlayMarker", args)
             args(0) = 0
-            webBrowser1.Document.InvokeScript("tooglePolyBounderies ", args)
+            webBrowser1.Document.InvokeScript("tooglePolyBounderies", args)
             args(0) = 0
             webBrowser1.Document.InvokeScript("Push_Add_New_Point", args)
 

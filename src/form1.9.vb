@@ -409,7 +409,7 @@ Partial Public Class form1
         tsmSavePlotPoly.Visible = False
     End Sub
 
-    Public Sub SavePolygone(ByVal Lat As Single, ByVal Lon As Single, ByVal Area_ID As Integer)
+    Public Sub SavePolygone(ByVal Lat As Single, ByVal Lon As Single, ByVal Area_ID As Integer) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.SavePolygone
         ' Str always writes "." as the decimal point and puts a space before positive numbers, for
         ' example Str(9.5) = " 9.5" and Str(-79.5) = "-79.5".
         BD.QueryInsert("Insert INTO AREAS_COORDINATES(lat, lon, area_ID) VALUES (" & Str(Lat) & "," & Str(Lon) & "," & Area_ID & ")", "")
@@ -421,7 +421,7 @@ Partial Public Class form1
     ''' This expects "(lat, lng)". The previous centre is saved before the new one replaces it, for
     ''' example "(9.5, -79.5)" gives 9.5 and -79.5.
     ''' </summary>
-    Public Sub MapCenter(ByVal LatLon As String)
+    Public Sub MapCenter(ByVal LatLon As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.MapCenter
         previousLat = Last_Lat
         previousLng = Last_Lon
         LatLon = LatLon.Replace("(", "")
@@ -459,7 +459,7 @@ Partial Public Class form1
             Case 21 : tsZoom21.BackColor = color
         End Select
     End Sub
-    Public Sub setZoom(ByVal zoom As String)
+    Public Sub setZoom(ByVal zoom As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.setZoom
         ToolStripStatusLabel2.Text = "    Zoom = " + zoom
         ' The old level's button is put back to RoyalBlue before the new one is highlighted. On
         ' the first call CenterZoom is 0, so no button changes.
@@ -471,19 +471,19 @@ Partial Public Class form1
     End Sub
 
     ''Cuando muevo el mapa desde Google Earth, esta llamada selecciona el ComboBox.
-    Public Sub selectCombo(ByVal OUTL As String)
+    Public Sub selectCombo(ByVal OUTL As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.selectCombo
         ' notCenterOUTL is True only while the combo text is set here.
         notCenterOUTL = True
         ComboIconOUTL.Text = OUTL
         notCenterOUTL = False
     End Sub
 
-    Public Sub SaveMarkerInPolygone(ByVal OUTL As String, ByVal Area_ID As Integer)
+    Public Sub SaveMarkerInPolygone(ByVal OUTL As String, ByVal Area_ID As Integer) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.SaveMarkerInPolygone
         'Poligonos
         BD.QueryInsert("replace INTO AREAS_OUTL VALUES (" & NumericList(OUTL) & "," & Area_ID & ")", "")
     End Sub
 
-    Public Sub SaveFlujoInPolygone(ByVal flujo As String, ByVal Area_ID As Integer)
+    Public Sub SaveFlujoInPolygone(ByVal flujo As String, ByVal Area_ID As Integer) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.SaveFlujoInPolygone
         'Poligonos
         BD.QueryInsert("replace INTO AREAS_FLUJOS VALUES (" & NumericList(flujo) & "," & Area_ID & ")", "")
     End Sub

@@ -92,9 +92,9 @@ Public Class frmPolygonosLoad
 
         If RadioButton1.Checked = True Then
             ' Outlet areas are sorted by OUTL_ID, not by name.
-            FillComboBox(cboAreas, QueryView("Select AREA_ID, Area_NAME  from AREAS where OUTL_ID <> 0 order by  OUTL_ID", ""), False)
+            FillComboBox(cboAreas, BD.QueryView("Select AREA_ID, Area_NAME  from AREAS where OUTL_ID <> 0 order by  OUTL_ID", ""), False)
         Else
-            FillComboBox(cboAreas, QueryView("Select AREA_ID, Area_NAME from AREAS where (OUTL_ID = 0 or OUTL_ID is null) and Submarket = 0  order by  Area_NAME", ""), False)
+            FillComboBox(cboAreas, BD.QueryView("Select AREA_ID, Area_NAME from AREAS where (OUTL_ID = 0 or OUTL_ID is null) and Submarket = 0  order by  Area_NAME", ""), False)
         End If
     End Sub
    
@@ -107,7 +107,7 @@ Public Class frmPolygonosLoad
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' A count of 0 means the area is not marked Deletable=1 or was not found. With an empty
         ' list, CInt(Nothing) gives 0 and lands here too.
-        If QueryView("select count(*) from AREAS  where AREA_ID=" & CInt(cboAreas.SelectedValue) & " and Deletable=1", "").Rows(0)(0) = 0 Then
+        If BD.QueryView("select count(*) from AREAS  where AREA_ID=" & CInt(cboAreas.SelectedValue) & " and Deletable=1", "").Rows(0)(0) = 0 Then
             MsgBox("you can't delete this area")
             Exit Sub
         End If
@@ -119,17 +119,17 @@ Public Class frmPolygonosLoad
 
             ' Child rows go before the AREAS row, so no outlet links or coordinates are left for
             ' an area that no longer exists.
-            QueryDelete("delete from AREAS_OUTL where Area_ID=" & CInt(cboAreas.SelectedValue), "")
-            QueryDelete("delete from AREAS_COORDINATES where Area_ID=" & CInt(cboAreas.SelectedValue), "")
-            QueryDelete("delete from AREAS where Area_ID=" & CInt(cboAreas.SelectedValue), "")
+            BD.QueryDelete("delete from AREAS_OUTL where Area_ID=" & CInt(cboAreas.SelectedValue), "")
+            BD.QueryDelete("delete from AREAS_COORDINATES where Area_ID=" & CInt(cboAreas.SelectedValue), "")
+            BD.QueryDelete("delete from AREAS where Area_ID=" & CInt(cboAreas.SelectedValue), "")
             MsgBox("Deleted")
         End If
         ' The list is reloaded after Yes, No or Cancel alike. These queries must stay the same as
         ' in RadioButton1_CheckedChanged.
         If RadioButton1.Checked = True Then
-            FillComboBox(cboAreas, QueryView("Select AREA_ID, Area_NAME  from AREAS where  OUTL_ID <> 0  order by  OUTL_ID", ""), False)
+            FillComboBox(cboAreas, BD.QueryView("Select AREA_ID, Area_NAME  from AREAS where  OUTL_ID <> 0  order by  OUTL_ID", ""), False)
         Else
-            FillComboBox(cboAreas, QueryView("Select AREA_ID, Area_NAME from AREAS where (OUTL_ID = 0 or OUTL_ID is null) and Submarket = 0  order by  Area_NAME", ""), False)
+            FillComboBox(cboAreas, BD.QueryView("Select AREA_ID, Area_NAME from AREAS where (OUTL_ID = 0 or OUTL_ID is null) and Submarket = 0  order by  Area_NAME", ""), False)
         End If
     End Sub
 

@@ -413,7 +413,7 @@ Public Class frmPricesChart
         ' at 22, starting at the point's X and extending to the right.
         Dim labelObj = New TextObj(CurveName, mypoint.X, mypoint.Y + yposition, CoordType.AxisXYScale, AlignH.Left, AlignV.Center)
         With labelObj
-            .ZOrder = ZOrder.A_InFrontOfAll
+            .ZOrder = ZOrder.A_InFront
             .FontSpec.Border.IsVisible = False
             .FontSpec.Fill.IsVisible = False
             .FontSpec.Size = 9
@@ -495,6 +495,10 @@ ByVal objState As ZedGraphControl.ContextMenuObjectState) Handles zg1.ContextMen
         InitializeComponent()
         AddHandler zg1.PointValueEvent, AddressOf MyPointValueEvent
     End Sub
+
+    Private Function MyPointValueEvent(ByVal sender As ZedGraphControl, ByVal pane As GraphPane, ByVal curve As CurveItem, ByVal iPt As Integer) As String
+        Return curve.Label.Text & ": " & curve.Points(iPt).Y & " (" & curve.Points(iPt).X & " Sites)"
+    End Function
 
     ''' <summary>
     ''' Any exception while building the chart is shown in a message box instead of reaching the

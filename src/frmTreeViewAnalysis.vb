@@ -63,10 +63,10 @@ Public Class frmTreeViewAnalysis
                 mySql = "select distinct c.P1_BR_NAME from OUTL as c where c.TYPE_OF_OPERATION<5 order by c.P1_BR_NAME"
             End If
 
-            dtRecord = QueryView(mySql, "")
+            dtRecord = BD.QueryView(mySql, "")
             If myArea_ID <> 0 Then
                 ' The area ID must exist in AREAS, because Rows(0) is read without a check.
-                Me.Text = QueryView("select Area_Name from AREAS where AREA_ID=" & myArea_ID.ToString, "").Rows(0).Item(0)
+                Me.Text = BD.QueryView("select Area_Name from AREAS where AREA_ID=" & myArea_ID.ToString, "").Rows(0).Item(0)
             Else
                 Me.Text = Market_Name
             End If
@@ -94,7 +94,7 @@ Public Class frmTreeViewAnalysis
             End If
 
             dtRecord1.Rows.Clear()
-            dtRecord1 = QueryView(mySql, "")
+            dtRecord1 = BD.QueryView(mySql, "")
 
             If dtRecord1.Rows.Count > 0 Then
                 For x = 0 To dtRecord1.Rows.Count - 1
@@ -167,7 +167,7 @@ Public Class frmTreeViewAnalysis
                 mySql = "select distinct c.P1_BR_NAME from OUTL as c where (c.TYPE_OF_OPERATION<5 or c.TYPE_OF_OPERATION=7) order by c.P1_BR_NAME"
             End If
 
-            dtRecord = QueryView(mySql, "")
+            dtRecord = BD.QueryView(mySql, "")
 
             npdvNode = TreeView1.Nodes.Add(Me.Text + " - PROJECTS")
             npdvNode.SelectedImageKey = "DORVANEX.bmp"
@@ -186,7 +186,7 @@ Public Class frmTreeViewAnalysis
             End If
 
             dtRecord1.Rows.Clear()
-            dtRecord1 = QueryView(mySql, "")
+            dtRecord1 = BD.QueryView(mySql, "")
 
             If dtRecord1.Rows.Count > 0 Then
                 For x = 0 To dtRecord1.Rows.Count - 1
@@ -405,7 +405,7 @@ Public Class frmTreeViewAnalysis
                         " from OUTL as c where " & cstrFilter.Replace("OUTL", "c") & " " & cstrVOL2.Replace("OUTL", "c") & ">0 group by c.P1_BR_NAME ) as P2 on P1.Brand=P2.Brand "
             End If
 
-            Dim dtRecord As DataTable = QueryView(mySql, "")
+            Dim dtRecord As DataTable = BD.QueryView(mySql, "")
             ' The item indexes follow the query's column order: 0 Brand, 1–6 G
             ' count/avg/total/outlet share/market share/ratio, 7–12 the same for D. Changing the
             ' SELECT list shifts them.
@@ -461,9 +461,9 @@ Public Class frmTreeViewAnalysis
             If e.Node.Text = "MARKET" Then
 
                 If myArea_ID <> 0 Then
-                    DataGridView1.DataSource = QueryView("select c.OUTL_ID as ID, c.OUTL_NAME as Name, c.P1_BR_NAME as Brand, " & cstrVOL1.Replace("OUTL", "c") & " as `AVG " & vol1 & "`, (" & cstrVOL2.Replace("OUTL", "c") & ") as `AVG " & vol2 & "` , (c.P3_VOL) as `AVG " & vol3 & "` from OUTL as c inner join AREAS_OUTL as a on c.OUTL_ID=a.OUTL_ID where " & cstrFilter.Replace("OUTL", "c") & " a.Area_ID=" & myArea_ID.ToString & " order by c.OUTL_ID", "")
+                    DataGridView1.DataSource = BD.QueryView("select c.OUTL_ID as ID, c.OUTL_NAME as Name, c.P1_BR_NAME as Brand, " & cstrVOL1.Replace("OUTL", "c") & " as `AVG " & vol1 & "`, (" & cstrVOL2.Replace("OUTL", "c") & ") as `AVG " & vol2 & "` , (c.P3_VOL) as `AVG " & vol3 & "` from OUTL as c inner join AREAS_OUTL as a on c.OUTL_ID=a.OUTL_ID where " & cstrFilter.Replace("OUTL", "c") & " a.Area_ID=" & myArea_ID.ToString & " order by c.OUTL_ID", "")
                 Else
-                    DataGridView1.DataSource = QueryView("select c.OUTL_ID as ID, c.OUTL_NAME as Name, c.P1_BR_NAME as Brand, " & cstrVOL1.Replace("OUTL", "c") & " as `AVG " & vol1 & "`, (" & cstrVOL2.Replace("OUTL", "c") & ") as `AVG " & vol2 & "` , (c.P3_VOL) as `AVG " & vol3 & "` from OUTL as c where " & cstrFilter.Replace("OUTL", "c") & " 1=1 order by c.OUTL_ID", "")
+                    DataGridView1.DataSource = BD.QueryView("select c.OUTL_ID as ID, c.OUTL_NAME as Name, c.P1_BR_NAME as Brand, " & cstrVOL1.Replace("OUTL", "c") & " as `AVG " & vol1 & "`, (" & cstrVOL2.Replace("OUTL", "c") & ") as `AVG " & vol2 & "` , (c.P3_VOL) as `AVG " & vol3 & "` from OUTL as c where " & cstrFilter.Replace("OUTL", "c") & " 1=1 order by c.OUTL_ID", "")
                 End If
 
             Else
@@ -486,7 +486,7 @@ Public Class frmTreeViewAnalysis
                 ' The second query adds one summary row. Its ID column holds the outlet count,
                 ' Client ID and Name are null, and the volumes are rounded averages. For example,
                 ' a brand with 3 outlets ends with a row whose ID is 3.
-                DataGridView1.DataSource = QueryView(mySql1 & " UNION " & mySql2, "")
+                DataGridView1.DataSource = BD.QueryView(mySql1 & " UNION " & mySql2, "")
 
             End If
 
@@ -511,7 +511,7 @@ Public Class frmTreeViewAnalysis
             VerticalSplitContainer.Panel2.VerticalScroll.Enabled = True
             ' estacion holds the outlet ID that the map, photo and data menu items use.
             estacion = Mid(e.Node.Text, IO2, IO1 - IO2)
-            DataGridView1.DataSource = QueryView("select OUTL_ID as ID, Client_ID, OUTL_NAME as Name, P1_BR_NAME as Brand, " & address & " as `Address`,  " & cstrVOL1 & " as `" & vol1 & "`, " & cstrVOL2 & " as `" & vol2 & "` , P3_VOL as `" & vol3 & "`  from OUTL where " & cstrFilter & " OUTL_ID=" & Mid(e.Node.Text, IO2, IO1 - IO2), "")
+            DataGridView1.DataSource = BD.QueryView("select OUTL_ID as ID, Client_ID, OUTL_NAME as Name, P1_BR_NAME as Brand, " & address & " as `Address`,  " & cstrVOL1 & " as `" & vol1 & "`, " & cstrVOL2 & " as `" & vol2 & "` , P3_VOL as `" & vol3 & "`  from OUTL where " & cstrFilter & " OUTL_ID=" & Mid(e.Node.Text, IO2, IO1 - IO2), "")
         End If
     End Sub
     Public Sub logo()
@@ -550,7 +550,7 @@ Public Class frmTreeViewAnalysis
         ' estacion is a Double concatenated as text, for example 123 becomes "123".
         Dim mySql As String = "SELECT * from OUTL where OUTL_ID= " & estacion & ";"
 
-        dtRecord = QueryView(mySql, "")
+        dtRecord = BD.QueryView(mySql, "")
 
         If dtRecord.Rows.Count > 0 Then
             Dim rNewRow As DataRow = dtRecord.Rows(0)

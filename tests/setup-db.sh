@@ -1,0 +1,15 @@
+#!/usr/bin/env bash
+# Starts MariaDB with lower_case_table_names=1 (the code names tables in varying case), loads the
+# catalogue schema and makes the account the tests use to create their model databases.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+printf '[mysqld]\nlower_case_table_names=1\n' > /etc/mysql/mariadb.conf.d/99-drare.cnf
+service mariadb start >/dev/null 2>&1 || true
+if [ "$(mysql -N -e 'select @@lower_case_table_names' 2>/dev/null)" != "1" ]; then
+  service mariadb stop >/dev/null 2>&1 || true
+  rm -rf /var/lib/mysql/*
+  mariadb-install-db --user=mysql >/dev/null
+  service mariadb start >/dev/null
+fi
+mysql < src/Database/DORVANEX_USERS.sql
+mysql -e "CREATE USER IF NOT EXISTS 'drare_test'@'localhost' IDENTIFIED BY 'drare_test'; GRANT ALL ON *.* TO 'drare_test'@'localhost' WITH GRANT OPTION;"
