@@ -82,7 +82,7 @@ Public Module TestDb
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If Not before.Contains(f) AndAlso f.Visible AndAlso f.Modal Then
                                        t.Stop()
-                                       seen = f.Text & "|" & String.Join("|", AllText(f))
+                                       seen = f.GetType().Name & "|" & f.Text & "|" & String.Join("|", AllText(f))
                                        If answer IsNot Nothing Then answer(f)
                                        If f.Visible Then f.Close()
                                        Exit For

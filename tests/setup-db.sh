@@ -1,9 +1,9 @@
 #!/usr/bin/env bash
-# Starts MariaDB with lower_case_table_names=1 (the code names tables in varying case), loads the
+# Starts MariaDB with lower_case_table_names=1 and the sql_mode the code's SQL was written for, loads the
 # catalogue schema and makes the account the tests use to create their model databases.
 set -euo pipefail
 cd "$(dirname "$0")/.."
-printf '[mysqld]\nlower_case_table_names=1\n' > /etc/mysql/mariadb.conf.d/99-drare.cnf
+printf '[mysqld]\nlower_case_table_names=1\nsql_mode=NO_ENGINE_SUBSTITUTION\n' > /etc/mysql/mariadb.conf.d/99-drare.cnf
 service mariadb start >/dev/null 2>&1 || true
 if [ "$(mysql -N -e 'select @@lower_case_table_names' 2>/dev/null)" != "1" ]; then
   service mariadb stop >/dev/null 2>&1 || true
