@@ -82,7 +82,8 @@ Public Module TestDb
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If Not before.Contains(f) AndAlso f.Visible AndAlso f.Modal Then
                                        t.Stop()
-                                       seen = f.GetType().Name & "|" & f.Text & "|" & String.Join("|", AllText(f))
+                                       Dim box = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                       seen = f.GetType().Name & "|" & f.Text & "|" & If(box Is Nothing, "", box.GetValue(f) & "|") & String.Join("|", AllText(f))
                                        If answer IsNot Nothing Then answer(f)
                                        If f.Visible Then f.Close()
                                        Exit For
@@ -92,6 +93,14 @@ Public Module TestDb
         t.Start()
         Return Function() seen
     End Function
+
+    ''' <summary>Lets the message loop run for about n tenths of a second.</summary>
+    Public Sub Pump(Optional n As Integer = 5)
+        For i = 1 To n
+            Application.DoEvents()
+            Threading.Thread.Sleep(100)
+        Next
+    End Sub
 
     Private Iterator Function AllText(c As Control) As IEnumerable(Of String)
         For Each child As Control In c.Controls
