@@ -326,7 +326,8 @@ Partial Public Class form1
         My.Settings.Setting_last_Map = MapView.Text
         My.Settings.Save()
 
-        ' After the wrong-password timeout, the form closes without asking.
+        ' After the wrong-password timeout, or a failed licence check in Load, the form closes
+        ' without asking.
         If timeElapsedWrongPwd Then
 
             e.Cancel = False

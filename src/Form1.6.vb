@@ -67,7 +67,7 @@ Partial Public Class form1
                 ' When the update fails, i_address is not advanced, so the same row is requested
                 ' again after the delay.
                 Delay(5)
-                Utilities.webBrowser1.Document.InvokeScript("obtenerRutaDistance", New Object(7) {tbCalcRoute.Rows(i_address).Item("lat1"), tbCalcRoute.Rows(i_address).Item("lon1"), tbCalcRoute.Rows(i_address).Item("LATY_NUM"), tbCalcRoute.Rows(i_address).Item("LONX_NUM"), tbCalcRoute.Rows(i_address).Item("fromID"), tbCalcRoute.Rows(i_address).Item("ToID"), Nothing, Nothing})
+                Utilities.webBrowser1.Document.InvokeScript("obtenerRutaDistance", New Object(7) {tbCalcRoute.Rows(i_address - 1).Item("lat1"), tbCalcRoute.Rows(i_address - 1).Item("lon1"), tbCalcRoute.Rows(i_address - 1).Item("LATY_NUM"), tbCalcRoute.Rows(i_address - 1).Item("LONX_NUM"), tbCalcRoute.Rows(i_address - 1).Item("fromID"), tbCalcRoute.Rows(i_address - 1).Item("ToID"), Nothing, Nothing})
                 Exit Sub
             End If
         End If
@@ -147,6 +147,8 @@ Partial Public Class form1
             verify()
             ' Setup stops here for an unregistered version, before any map or data loading.
             If versionUnregister Then
+                ' Closes without the exit question, whose No would keep the window open unlicensed.
+                timeElapsedWrongPwd = True
                 Me.Close()
                 Exit Sub
             End If

@@ -40,7 +40,7 @@ Public Class FormTest
 
     Public Const Path As String = "C:\...\DataSet1.txt"
 
-    Private QueryStringLoad As String = "SELECT  lat, lon  FROM test"
+    Private QueryStringLoad As String = "SELECT  lat as Laty_Num, lon as LonX_Num  FROM test"
 
     Private Sub FormTest_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         main()
@@ -107,28 +107,28 @@ Public Class FormTest
             'First
             SNNarray(i).CoordY = dt.Rows.Item(il).Item("Laty_Num") - 0.0005
             SNNarray(i).CoordX = dt.Rows.Item(il).Item("LonX_Num") - 0.0005
-            SNNarray(i).Point = il
+            SNNarray(i).Point = i
             SNNarray(i).ClusterID = -1
             SNNarray(i).Type = ""
             i = i + 1
             'Second
             SNNarray(i).CoordY = dt.Rows.Item(il).Item("Laty_Num") + 0.0005
             SNNarray(i).CoordX = dt.Rows.Item(il).Item("LonX_Num") + 0.0005
-            SNNarray(i).Point = il + 1
+            SNNarray(i).Point = i
             SNNarray(i).ClusterID = -1
             SNNarray(i).Type = ""
             i = i + 1
             'Third
             SNNarray(i).CoordY = dt.Rows.Item(il).Item("Laty_Num") - 0.0005
             SNNarray(i).CoordX = dt.Rows.Item(il).Item("LonX_Num") + 0.0005
-            SNNarray(i).Point = il + 2
+            SNNarray(i).Point = i
             SNNarray(i).ClusterID = -1
             SNNarray(i).Type = ""
             i = i + 1
             'Fourth
             SNNarray(i).CoordY = dt.Rows.Item(il).Item("Laty_Num") + 0.0005
             SNNarray(i).CoordX = dt.Rows.Item(il).Item("LonX_Num") - 0.0005
-            SNNarray(i).Point = il + 3
+            SNNarray(i).Point = i
             SNNarray(i).ClusterID = -1
             SNNarray(i).Type = ""
             i = i + 1

@@ -7,7 +7,7 @@ Class clsPriceAreas
 
             BD.QueryInsert("CREATE TABLE IF NOT EXISTS `PZ` ( `ID` INT(10) NOT NULL AUTO_INCREMENT, `SO` INT(10) NOT NULL, `Competitor_ID` INT(10) NOT NULL, `Type_Comp` VARCHAR(5) NOT NULL, `CIA_ID` INT(10) NOT NULL, `Ref_Prod` SMALLINT(6) NOT NULL,  `Vol_Change` INT(10) NOT NULL, `Vol_SO_EFFECT` INT(10) NOT NULL, `ZONE_ID` INT(10) NOT NULL, `KC` TINYINT(4) NOT NULL, `ACTIVE` SMALLINT(6) NOT NULL DEFAULT '1', `COMMENTS` VARCHAR(200) NOT NULL DEFAULT '', " & vbTab & "PRIMARY KEY (`ID`) ) COLLATE='utf8_general_ci' ENGINE = MyISAM ROW_FORMAT=DEFAULT", "")
 
-            Dim Q_Outlets As DataTable = BD.queryDataTable("Select * From OUTL Where P1_BR_NAME='TERPEL' or P1_BR_NAME='ACCEL' And (Type_Of_Operation<5) And (P1_Vol>0)")
+            Dim Q_Outlets As DataTable = BD.queryDataTable("Select * From OUTL Where (P1_BR_NAME='TERPEL' or P1_BR_NAME='ACCEL') And (Type_Of_Operation<5) And (P1_Vol>0)")
 
             Dim TBMin_N_KC_SO As DataTable
 

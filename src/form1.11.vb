@@ -156,7 +156,6 @@ Partial Public Class form1
             args(4) = tb.Rows(i_address).Item("fromID")
             args(5) = tb.Rows(i_address).Item("toID")
             Utilities.webBrowser1.Document.InvokeScript("obtenerRutaPoints", args)
-            i_address = i_address + 1
         Else
             MsgBox("finished")
         End If
@@ -305,6 +304,7 @@ Partial Public Class form1
     End Function
 
     Private Sub FindAddressToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindAddressToolStripMenuItem.Click
+        If frmFindAddress.IsDisposed Then frmFindAddress = New frmFindAddress
         frmFindAddress.Show()
 
     End Sub
@@ -318,8 +318,8 @@ Partial Public Class form1
         Dim id_Tactic As Integer
         Dim dtMaster, dtSlave As DataTable
         For Each info In files
-            If UCase(Strings.Left(info.ToString, Len(info.ToString) - 4)) <> UCase(Utilities.Market_Name) And UCase(Strings.Right(info.ToString, 3)) = "DORVANEX" Then
-                tacName = Strings.Left(info.ToString, Len(info.ToString) - 4)
+            If UCase(Strings.Left(info.Name, Len(info.Name) - 9)) <> UCase(Utilities.Market_Name) And UCase(Strings.Right(info.Name, 8)) = "DORVANEX" Then
+                tacName = Strings.Left(info.Name, Len(info.Name) - 9)
                 ' The new tactic id is the current maximum plus one. An empty TACTIC table gives
                 ' NZ 0, so the first id is 1.
                 id_Tactic = NZ(BD.QueryView("select max(tactic_ID) from TACTIC", "").Rows(0).Item(0), 0) + 1

@@ -176,7 +176,7 @@ Partial Public Class form1
         i_address += 1
     End Sub
     Private Sub DistancesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DistancesToolStripMenuItem.Click
-        webBrowser1.Document.InvokeScript("obtenerRutaPoints", New Object() {-75.544162, 6.338118, -75.586181, 6.248442, 1, 2, Nothing})
+        webBrowser1.Document.InvokeScript("obtenerRutaPoints", New Object() {6.338118, -75.544162, 6.248442, -75.586181, 1, 2, Nothing})
     End Sub
 
     Private Sub CargarTacticasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CargarTacticasToolStripMenuItem.Click

@@ -241,6 +241,7 @@ Partial Public Class form1
             SQLinsert = SQLinsert.Substring(0, SQLinsert.Length - 1) & ")"
             SQLSelet = SQLSelet.Substring(0, SQLSelet.Length - 1) & " from OUTL2"
             SQL = SQLinsert & SQLSelet
+            BD.QueryInsert(SQL)
             MsgBox("done")
         Catch ex As Exception
             MsgBox(ex.Message)

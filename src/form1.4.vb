@@ -18,14 +18,13 @@ Partial Public Class form1
         Dim pwd As String = InputBox("There has been inactivity for a along period of time, Please type in your password.", "Inactivity Period")
 
         ' InputBox returns an empty string on Cancel as well, so cancelling also closes the
-        ' window.
+        ' window, with no exit question that could keep it open unlocked.
         If pwd = "" Then
+            timeElapsedWrongPwd = True
             Me.Close()
         ElseIf pwd = ApplicationUserPassword Then
             inactivityMonitor.Enabled = True
         Else
-            ' This flag is set only for a wrong, non-empty entry. An empty entry closes the window
-            ' without setting it.
             timeElapsedWrongPwd = True
             MsgBox("Wrong password, the program will close.")
             Me.Close()

@@ -257,7 +257,7 @@ Partial Public Class form1
             Else
 
                 'Volumenes TACTICO
-                OutletYesQuery = "Select OUTL.OUTL_ID, OUTL.OUTL_NAME, OUTL.LATY_NUM, OUTL.LONX_NUM, OUTL.P1_BR_NAME, OUTL.TYPE_OF_OPERATION,"
+                OutletYesQuery = "Select OUTL.OUTL_ID, OUTL.OUTL_NAME, OUTL.LATY_NUM, OUTL.LONX_NUM, OUTL.P" & ActiveProduct & "_BR_Name As P1_BR_NAME, OUTL.TYPE_OF_OPERATION,"
                 'añadimos los volumenes
                 OutletYesQuery &= strP1_Vol & " as `" & P1_Vol_Label & "`,"
                 OutletYesQuery &= strP2_Vol & " as `" & P2_Vol_Label & "`,"

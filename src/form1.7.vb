@@ -303,7 +303,7 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
         Dim marker(3) As Object
         If OUTL.Checked Then marker(0) = 1 Else marker(0) = 0
         ' Each branch sets both the script flag and whether cboLabel is enabled.
-        If Labels.Checked Then marker(1) = 1 : cboLabel.Enabled = True Else : marker(1) = 0 : cboLabel.Enabled = False
+        If Labels.Checked Then marker(1) = 1 : cboLabel.Enabled = True Else marker(1) = 0 : cboLabel.Enabled = False
         If chTraffic.Checked Then
             UpdateFlujosToolStripMenuItem.Visible = True
             marker(2) = 1

@@ -303,10 +303,10 @@ Partial Public Class form1
                     thr3 = result.Rows(thr1 - 1).Item(0)
                     thr4 = result.Rows(thr1 - 1).Item(0)
                 Else
-                    Thr0 = result.Rows(thr1 - 1).Item(0)
-                    thr2 = result.Rows(thr1 * 2 - 1).Item(0)
-                    thr3 = result.Rows(thr1 * 3 - 1).Item(0)
-                    thr4 = result.Rows(thr1 * 4 - 1).Item(0)
+                    Thr0 = result.Rows(thr1).Item(0)
+                    thr2 = result.Rows(thr1 * 2).Item(0)
+                    thr3 = result.Rows(thr1 * 3).Item(0)
+                    thr4 = result.Rows(thr1 * 4).Item(0)
                 End If
                 For n = 0 To Num_Outl - 1
                     If Latitudes(n) <> Nothing And Longitudes(n) <> Nothing Then

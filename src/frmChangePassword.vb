@@ -50,6 +50,8 @@ Public Class frmChangePassword
         End If
 
         BD.workWithTheNewConnecionString("UPDATE USERS SET user_password = '" & SqlText(FuncionEncriptacion.EncriptarStr(TextBox2.Text)) & "' WHERE USERS_ID = " & userId)
+        ' The inactivity lock (form1.TimeElapsed) asks for the password kept at login.
+        Utilities.ApplicationUserPassword = TextBox2.Text
         MsgBox("The password has been changed")
         Me.Close()
 

@@ -186,7 +186,7 @@ Public Class frmEditTraffic
                 ' The new ID is the current maximum plus one. On an empty table NZ turns the null
                 ' maximum into 0, so the first ID is 1.
                 Dim ID As Integer = NZ(BD.QueryView("select max(ID) from FLUJOS", "").Rows(0).Item(0), 0) + 1
-                BD.QueryInsert("insert into FLUJOS(ID, Nombre_OUTL,LongX,LatiY,StreetName,SiteID_1,PrimSec_1,SiteID_2,PrimSec_2,SiteID_3,PrimSec_3, GASOLINE_TRAFFIC, GNV_TRAFFIC, DIESEL_TRAFFIC) values (" & ID & ", '" & Replace(Outl_name(cboSite1.SelectedIndex), "'", "''") & "'," & lon & "," & lat & ",'" & Replace(txtxStreet.Text, "'", "''") & "'," & OUTL(cboSite1.SelectedIndex) & "," & cboPrimSec1.SelectedIndex + 1 & "," & SiteID2 & "," & PrimSec2 & "," & SiteID3 & "," & PrimSec3 & "," & Gas & "," & GNV & "," & DSL & ")", "")
+                BD.QueryInsert("insert into FLUJOS(ID, Nombre_OUTL,LongX,LatiY,StreetName,SiteID_1,PrimSec_1,SiteID_2,PrimSec_2,SiteID_3,PrimSec_3, GASOLINE_TRAFFIC, GNV_TRAFFIC, DIESEL_TRAFFIC, TC_Territory, TC_Order) values (" & ID & ", '" & Replace(Outl_name(cboSite1.SelectedIndex), "'", "''") & "'," & lon & "," & lat & ",'" & Replace(txtxStreet.Text, "'", "''") & "'," & OUTL(cboSite1.SelectedIndex) & "," & cboPrimSec1.SelectedIndex + 1 & "," & SiteID2 & "," & PrimSec2 & "," & SiteID3 & "," & PrimSec3 & "," & Gas & "," & GNV & "," & DSL & "," & Territorio & "," & Order & ")", "")
             End If
             Me.Close()
         Catch ex As Exception

@@ -8,10 +8,11 @@ Public Class frmFTP
        String
         'extract only the filename
         Dim intPos As Integer
-        ' LastIndexOfAny takes the string as a character array. If there is no backslash it
-        ' returns -1, so +1 gives 0 and the whole string is returned. Example: "C:\fotos\a.jpg"
-        ' gives 8, then 9, then "a.jpg".
-        intPos = FileFullPath.LastIndexOfAny("\")
+        ' LastIndexOfAny takes the string as a character array, so a backslash or a slash (the
+        ' separator of the paths the file dialog gives under Mono) ends the folder part. If there is
+        ' none it returns -1, so +1 gives 0 and the whole string is returned. Example:
+        ' "C:\fotos\a.jpg" gives 8, then 9, then "a.jpg".
+        intPos = FileFullPath.LastIndexOfAny("\/")
         intPos = intPos + 1
         Return FileFullPath.Substring(intPos, Len(FileFullPath) - intPos)
     End Function
@@ -25,7 +26,7 @@ Public Class frmFTP
         Try
             If txtfile.Text.Length > 0 Then
                 'UPLOAD----------------------------------------------------------------------------
-                Dim ftp As New Utility.FTP.FTPclient("ftp://files.example/", "ftpuser", "YOUR_FTP_PASSWORD")
+                Dim ftp As New Utility.FTP.FTPclient(My.Settings.FTP_Host, "ftpuser", "YOUR_FTP_PASSWORD")
 
                 For fileIndex = 0 To filesCount - 1
                     ' Only names ending in "JPG" in any case are resized. ".jpeg" and every other

@@ -19,6 +19,7 @@ Public Class frmPolygonosSave
         If Edit_Poly Then
             BD.QueryDelete("delete from AREAS_COORDINATES where Area_ID=" & AREAS_ID, "")
             BD.QueryDelete("delete from AREAS_OUTL where Area_ID=" & AREAS_ID, "")
+            Edit_Poly = False
             webBrowser1.Document.InvokeScript("SavePoly", New Object() {AREAS_ID, Nothing})
             Close()
             Return

@@ -21,14 +21,14 @@ Public Class frmPricesAdjust
             ' Only rows tagged by CellEndEdit are written. A first cell above zero is an existing
             ' ID and gets an update. Otherwise the row is new and gets an insert.
             If DataGridView1.Rows(i).Cells(0).Tag = "Change" And NZ(DataGridView1.Rows(i).Cells(0).Value, 0) > 0 Then
-                BD.QueryUpdate("update PZ set vol_SO_EFFECT='" & SqlText(DataGridView1.Rows(i).Cells("vol_SO_EFFECT").Value) & "', Active='" & SqlText(DataGridView1.Rows(i).Cells("ACTIVE1").Value) & "', KC='" & SqlText(DataGridView1.Rows(i).Cells("KC").Value) & "', COMMENTS='" & SqlText(DataGridView1.Rows(i).Cells("COMMENTS").Value) & "' where ID=" & DataGridView1.Rows(i).Cells("ID").Value, "")
+                BD.QueryUpdate("update PZ set vol_SO_EFFECT='" & SqlText(DataGridView1.Rows(i).Cells("vol_SO_EFFECT").Value) & "', Active='" & If(CBool(DataGridView1.Rows(i).Cells("ACTIVE1").Value), 1, 0) & "', KC='" & SqlText(DataGridView1.Rows(i).Cells("KC").Value) & "', COMMENTS='" & SqlText(DataGridView1.Rows(i).Cells("COMMENTS").Value) & "' where ID=" & DataGridView1.Rows(i).Cells("ID").Value, "")
                 ' Clearing the tag keeps the row out of the next save until it is edited again.
                 DataGridView1.Rows(i).Cells(0).Tag = ""
             ElseIf DataGridView1.Rows(i).Cells(0).Tag = "Change" And NZ(DataGridView1.Rows(i).Cells(0).Value, 0) = 0 Then
                 ' Column 0 is the hidden ID, so the check starts at 1. One empty cell stops the
                 ' whole save, and rows written before it stay saved.
                 For j As Integer = 1 To DataGridView1.Columns.Count - 1
-                    If NZ(DataGridView1.Rows(i).Cells(j).Value, "-1") = "-1" Then
+                    If CStr(NZ(DataGridView1.Rows(i).Cells(j).Value, "-1")) = "-1" Then
                         MsgBox("you can't leave an empty cell in the new row number " & i + 1)
                         Exit Sub
                     End If
@@ -36,7 +36,7 @@ Public Class frmPricesAdjust
                 Next
                 ' This marks the row as no longer new, so a later save does not insert it again.
                 DataGridView1.Rows(i).Cells(0).Value = 1
-                BD.QueryInsert("insert into PZ(SO, Competitor_id, type_comp, ref_prod, vol_SO_EFFECT, active, KC,COMMENTS) values('" & SqlText(DataGridView1.Rows(i).Cells("SO").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("Competitor_id").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("type_comp").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("ref_prod").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("vol_SO_EFFECT").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("ACTIVE1").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("KC").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("COMMENTS").Value) & "')", "")
+                BD.QueryInsert("insert into PZ(CIA_ID, ZONE_ID, SO, Competitor_id, type_comp, ref_prod, vol_SO_EFFECT, active, KC,COMMENTS) select CIA_ID, ZONE_ID, '" & SqlText(DataGridView1.Rows(i).Cells("SO").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("Competitor_id").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("type_comp").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("ref_prod").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("vol_SO_EFFECT").Value) & "','" & If(CBool(DataGridView1.Rows(i).Cells("ACTIVE1").Value), 1, 0) & "','" & SqlText(DataGridView1.Rows(i).Cells("KC").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("COMMENTS").Value) & "' from PZ where CIA_ID=" & cia_id & " limit 1", "")
                 DataGridView1.Rows(i).Cells(0).Tag = ""
 
             End If

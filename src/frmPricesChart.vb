@@ -397,9 +397,6 @@ Public Class frmPricesChart
 
         myPane.Chart.Border.GradientFill = New Fill(Color.White, Color.SteelBlue, Color.White, 45.0F)
         myPane.Fill = New Fill(Color.White, Color.SteelBlue, Color.White, 45.0F)
-        ' Indexing curve 1 needs at least two curves on the pane; with zero or one brand this
-        ' throws, and setSelected turns the exception into a message box.
-        myPane.CurveList(1).IsVisible = True
         base.IsShowPointValues = True
         ' Recalculates the axis ranges from the new curves; it must run after the curves are added
         ' or the axes keep the previous range.

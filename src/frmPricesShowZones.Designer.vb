@@ -366,7 +366,7 @@ Partial Class frmPricesShowZones
         Me.tsbCollapse.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbCollapse.Name = "tsbCollapse"
         Me.tsbCollapse.Size = New System.Drawing.Size(23, 22)
-        Me.tsbCollapse.Tag = "0"
+        Me.tsbCollapse.Tag = "1"
         Me.tsbCollapse.Text = "tsbCollapse"
         Me.tsbCollapse.ToolTipText = "Hide"
         '
@@ -377,7 +377,7 @@ Partial Class frmPricesShowZones
         Me.tsbCheckBox.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbCheckBox.Name = "tsbCheckBox"
         Me.tsbCheckBox.Size = New System.Drawing.Size(23, 22)
-        Me.tsbCheckBox.Tag = "0"
+        Me.tsbCheckBox.Tag = "1"
         Me.tsbCheckBox.Text = "Include Selection"
         '
         'ToolStripSeparator1

@@ -24,7 +24,7 @@ Public Class frmPricesShowZones
         FillComboBox(cboProduct, BD.QueryView("select REF_PROD, DESCRIPTION from PRICE_PRODS where ACTIVE =1 order by REF_PROD", ""), False, "")
 
         If dt_Dates.Rows.Count > 1 Then
-            cboFrom.SelectedIndex = dt_Dates.Rows.Count - 4
+            cboFrom.SelectedIndex = Math.Max(0, dt_Dates.Rows.Count - 4)
             cboTO.SelectedIndex = dt_Dates.Rows.Count - 1
         End If
         Dim i As Integer

@@ -56,7 +56,7 @@ Partial Class frmTranslation
         '
         Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Items.AddRange(New Object() {"English", "Español", "Português", "日本"})
+        Me.ComboBox1.Items.AddRange(New Object() {"English", "Español", "Português", "日本", "Française"})
         Me.ComboBox1.Location = New System.Drawing.Point(13, 3)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(170, 21)

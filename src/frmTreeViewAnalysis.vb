@@ -335,8 +335,7 @@ Public Class frmTreeViewAnalysis
             MyMenu2.Items.Item(4).Visible = False
             MyMenu2.Items.Item(5).Visible = True
         ElseIf e.Button = MouseButtons.Right And e.Node.Level = 2 Then
-            ' A right-click on an outlet does not set estacion. Mapa, Foto and Datos therefore act
-            ' on the outlet last left-clicked.
+            estacion = Mid(e.Node.Text, 1, InStr(1, e.Node.Text, "/") - 1)
             TreeView1.ContextMenuStrip = MyMenu2
             MyMenu2.Items.Item(0).Visible = False
             MyMenu2.Items.Item(1).Visible = False
@@ -579,8 +578,7 @@ Public Class frmTreeViewAnalysis
         ' nSubjectOUTL is set before the form is created, so the form opened below sees the
         ' current outlet.
         nSubjectOUTL = estacion
-        ' The one-pager form is chosen by MODEL, or by market name for the Chile market. Both
-        ' JPCST and LAGAS use frmOnePAGER_JP.
+        ' The one-pager form is chosen by MODEL, or by market name for the Chile market.
         If MODEL = "HOCST" Then
             Dim f6 As OnePAGERHonduras
             f6 = New OnePAGERHonduras
@@ -594,8 +592,8 @@ Public Class frmTreeViewAnalysis
             f6 = New frmOnePAGER_JP
             f6.Show()
         ElseIf MODEL = "LAGAS" Then
-            Dim f6 As frmOnePAGER_JP
-            f6 = New frmOnePAGER_JP
+            Dim f6 As frmOnePAGERgasLat
+            f6 = New frmOnePAGERgasLat
             f6.Show()
         Else
             Dim f6 As frmOnePAGERgasLat

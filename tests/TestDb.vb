@@ -94,6 +94,30 @@ Public Module TestDb
         Return Function() seen
     End Function
 
+    ''' <summary>
+    ''' Like WhenShown, for every modal window until the returned function is called: each is described,
+    ''' answered (by default Yes, which also closes a message box) and closed; the main window is left alone.
+    ''' </summary>
+    Public Function AllShown(Optional answer As Action(Of Form) = Nothing) As Func(Of List(Of String))
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Visible AndAlso f.Modal AndAlso Not TypeOf f Is DrareDor.form1 Then
+                                       Dim box = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                       seen.Add(f.GetType().Name & "|" & f.Text & "|" & If(box Is Nothing, "", box.GetValue(f) & "|") & String.Join("|", AllText(f)))
+                                       If answer IsNot Nothing Then answer(f) Else f.DialogResult = DialogResult.Yes
+                                       If f.Visible Then f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return Function()
+                   t.Stop()
+                   Return seen
+               End Function
+    End Function
+
     ''' <summary>Lets the message loop run for about n tenths of a second.</summary>
     Public Sub Pump(Optional n As Integer = 5)
         For i = 1 To n

@@ -190,6 +190,16 @@ Namespace My
                 Me("Catalogue_Host") = value
             End Set
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("ftp://files.example/")>
+        Public Property FTP_Host() As String
+            Get
+                Return CType(Me("FTP_Host"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("FTP_Host") = value
+            End Set
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>

@@ -50,7 +50,9 @@ Namespace ExcelDataReader2
                     End If
                     If Not (first And IsFirstRowAsColumnNames) Then
                         Dim values(inner.FieldCount - 1) As Object
-                        inner.GetValues(values)
+                        For c = 0 To inner.FieldCount - 1
+                            values(c) = inner.GetValue(c)
+                        Next
                         table.Rows.Add(values)
                     End If
                     first = False

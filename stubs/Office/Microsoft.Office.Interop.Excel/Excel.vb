@@ -1,5 +1,9 @@
 ' Stand-in for the Excel program and its interop assembly (Microsoft.Office.Interop.Excel), which can't be had here.
 ' It keeps the workbooks, sheets and cells the program fills in memory; it shows nothing.
+' Setting Application.Visible to True is when a user would see the workbooks: from then on, and again
+' after every change (as a visible Excel window shows it), the stand-in writes them out as text to the
+' file Excel.txt beside the program: each sheet's name, its merged ranges, and each cell's value with
+' its bold, font size and colour index.
 Imports System.Collections.Generic
 Imports System.IO
 Imports System.IO.Compression
@@ -10,15 +14,55 @@ Namespace Microsoft.Office.Interop.Excel
 
     <ComVisible(True), ProgId("Excel.Application")>
     Public Class Application
-        Public ReadOnly Property Workbooks As New Workbooks
+        Public ReadOnly Property Workbooks As New Workbooks(Me)
+        Private shown As Boolean
+
         Public Property Visible As Boolean
+            Get
+                Return shown
+            End Get
+            Set(v As Boolean)
+                shown = v
+                Show()
+            End Set
+        End Property
+
+        Friend Sub Show()
+            If Not shown Then Return
+            Dim sb As New System.Text.StringBuilder
+            For Each wb In Workbooks.list
+                For Each ws In wb.Worksheets.list
+                    sb.AppendLine("Sheet """ & ws.Name & """")
+                    For Each m In ws.Merged
+                        sb.AppendLine("  merged " & m)
+                    Next
+                    Dim keys As New List(Of String)(ws.Cells.Keys)
+                    keys.Sort(Function(a, b) If(RowOf(a) <> RowOf(b), RowOf(a).CompareTo(RowOf(b)), If(a.Length <> b.Length, a.Length.CompareTo(b.Length), String.CompareOrdinal(a, b))))
+                    For Each k In keys
+                        Dim c = ws.Cells(k)
+                        sb.AppendLine("  " & k & ": """ & Convert.ToString(c.Value).Replace(vbCr, "\r") & """ bold " & c.Bold & ", size " & c.Size & ", color " & c.ColorIndex)
+                    Next
+                Next
+            Next
+            File.WriteAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Excel.txt"), sb.ToString)
+        End Sub
+
+        Private Shared Function RowOf(key As String) As Integer
+            Return CInt(Regex.Match(key, "\d+").Value)
+        End Function
     End Class
 
     Public Class Workbooks
-        Private ReadOnly list As New List(Of Workbook)
+        Friend ReadOnly list As New List(Of Workbook)
+        Private ReadOnly app As Application
+
+        Friend Sub New(app As Application)
+            Me.app = app
+        End Sub
 
         Public Function Add() As Workbook
             Dim wb As New Workbook
+            wb.Worksheets.App = app
             wb.Worksheets.Add()
             list.Add(wb)
             Return wb
@@ -28,6 +72,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' opens as one empty sheet. Cell contents are not read.
         Public Function Open(Filename As String) As Workbook
             Dim wb As New Workbook
+            wb.Worksheets.App = app
             If Filename.ToLower.EndsWith(".xlsx") Then
                 Using z = ZipFile.OpenRead(Filename), r As New StreamReader(z.GetEntry("xl/workbook.xml").Open())
                     For Each m As Match In Regex.Matches(r.ReadToEnd, "<sheet [^>]*name=""([^""]*)""")
@@ -53,6 +98,7 @@ Namespace Microsoft.Office.Interop.Excel
         Implements IEnumerable
 
         Friend ReadOnly list As New List(Of Worksheet)
+        Friend App As Application
         Private made As Integer
 
         Public Function Item(Index As Integer) As Object
@@ -62,8 +108,9 @@ Namespace Microsoft.Office.Interop.Excel
         ' Like Excel with no Before/After, the new sheet goes before the others (the active one).
         Public Function Add(Optional Before As Object = Nothing, Optional After As Object = Nothing, Optional Count As Object = Nothing, Optional Type As Object = Nothing) As Worksheet
             made += 1
-            Dim ws As New Worksheet With {.Name = "Sheet" & made}
+            Dim ws As New Worksheet With {.Name = "Sheet" & made, .App = App}
             list.Insert(0, ws)
+            ws.Changed()
             Return ws
         End Function
 
@@ -83,6 +130,11 @@ Namespace Microsoft.Office.Interop.Excel
         Public ReadOnly Property Columns As New Range(Me, "A:XFD")
         Friend ReadOnly Cells As New Dictionary(Of String, Cell)
         Friend ReadOnly Merged As New List(Of String)
+        Friend App As Application
+
+        Friend Sub Changed()
+            If App IsNot Nothing Then App.Show()
+        End Sub
 
         Public ReadOnly Property Range(Cell1 As String) As Range
             Get
@@ -154,6 +206,7 @@ Namespace Microsoft.Office.Interop.Excel
                 For Each c In Cells()
                     c.Value = v
                 Next
+                sheet.Changed()
             End Set
         End Property
 
@@ -161,8 +214,13 @@ Namespace Microsoft.Office.Interop.Excel
         Public ReadOnly Property Interior As New Interior(Me)
         Public Property ColumnWidth As Double
 
+        Friend Sub Changed()
+            sheet.Changed()
+        End Sub
+
         Public Sub Merge()
             sheet.Merged.Add(address)
+            sheet.Changed()
         End Sub
 
         Public ReadOnly Property EntireColumn As Range
@@ -192,6 +250,7 @@ Namespace Microsoft.Office.Interop.Excel
                 For Each c In range.Cells()
                     c.Bold = v
                 Next
+                range.Changed()
             End Set
         End Property
 
@@ -203,6 +262,7 @@ Namespace Microsoft.Office.Interop.Excel
                 For Each c In range.Cells()
                     c.Size = v
                 Next
+                range.Changed()
             End Set
         End Property
     End Class
@@ -222,6 +282,7 @@ Namespace Microsoft.Office.Interop.Excel
                 For Each c In range.Cells()
                     c.ColorIndex = v
                 Next
+                range.Changed()
             End Set
         End Property
     End Class
