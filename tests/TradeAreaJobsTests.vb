@@ -215,6 +215,9 @@ Public Class TradeAreaJobsTests
 
     <Fact>
     Public Sub Settings_saves_the_trade_area_and_sends_its_distance_in_miles_and_Reset_restores_the_defaults()
+        ' Under Mono an earlier Save can leave unread settings empty; start from the defaults.
+        DrareDor.My.MySettings.Default.Reset()
+        TestDb.UseThisMachine()
         Dim fo = Open()
         Dim answers As New Dictionary(Of String, Action(Of frmTradeAreaSettings)) From {
             {"(0,3.10685596118667,""Red"",""4"",""0.5"",""0"",0)", Sub(s)
