@@ -36,22 +36,12 @@ Public Class AnalysisJobsTests
         TestDb.Exec(db, "UPDATE OUTL SET TYPE_OF_OPERATION=7, P1_VOL_TAC=600 WHERE OUTL_ID=4")
     End Sub
 
-    Private Shared Function Member(o As Object, name As String) As Object
-        Dim p = o.GetType().GetProperty(name, Flags)
-        If p IsNot Nothing Then Return p.GetValue(o)
-        Return o.GetType().GetField(name, Flags).GetValue(o)
-    End Function
-
-    Private Shared Function Opened(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
     ''' <summary>
     ''' The tree forms give their grid AutoSize, which Mono's DataGridView answers by repainting without
     ''' end once the message loop runs (a map call or a message box): the test turns it off.
     ''' </summary>
     Private Shared Function OpenedTree(Of T As Form)() As T
-        Dim f = Opened(Of T)()
+        Dim f = OpenForm(Of T)()
         CType(Member(f, "DataGridView1"), DataGridView).AutoSize = False
         Return f
     End Function
@@ -68,10 +58,6 @@ Public Class AnalysisJobsTests
 
     Private Shared Sub ClickNode(f As Form, n As TreeNode, Optional b As MouseButtons = MouseButtons.Left)
         MainWindow.Run(f, "TreeView1_NodeMouseClick", n.TreeView, New TreeNodeMouseClickEventArgs(n, b, 1, 0, 0))
-    End Sub
-
-    Private Shared Sub Menu(f As Form, handler As String)
-        MainWindow.Run(f, handler, Nothing, EventArgs.Empty)
     End Sub
 
     Private Shared Function Grid(f As Form, Optional name As String = "DataGridView1") As DataTable
@@ -126,21 +112,11 @@ Public Class AnalysisJobsTests
         box.DialogResult = DialogResult.OK
     End Sub
 
-    ''' <summary>Map calls of a job that ends in a call padded with Nothing, which Mono's InvokeScript refuses (brief).</summary>
-    Private Shared Function CallsUntilNothingArg(job As Action) As List(Of String)
-        Return MainWindow.MapCalls(Sub()
-                Try
-                    job()
-                Catch ex As Exception When TypeOf If(ex.InnerException, ex) Is NullReferenceException
-                End Try
-            End Sub)
-    End Function
-
     <Fact>
     Public Sub Tree_region_shows_brand_shares_of_the_market_and_a_region_the_outlets_and_one_outlet()
         Dim db = "drare_h8_region"
         Dim fo = Open(db, fill:=Sub() FillOutlets(db))
-        Menu(fo, "TreeToolStripMenuItem_Click")
+        Click(fo, "TreeToolStripMenuItem_Click")
         Dim f = OpenedTree(Of frmTreeRegion)()
         Dim root = Node(f, "REGIONS - BASE CASE")
         Assert.Equal({"R1", "R2"}, root.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).OrderBy(Function(s) s))
@@ -172,21 +148,21 @@ Public Class AnalysisJobsTests
     Public Sub Tree_region_menu_centres_shows_photo_and_data_and_the_map_reloads_the_checked_outlets()
         Dim db = "drare_h8_regmenu"
         Dim fo = Open(db, market:="Sapporo", fill:=Sub() FillOutlets(db))
-        Menu(fo, "TreeToolStripMenuItem_Click")
+        Click(fo, "TreeToolStripMenuItem_Click")
         Dim f = OpenedTree(Of frmTreeRegion)()
         ClickNode(f, Node(f, "REGIONS - BASE CASE", "R1", "MARKET", "3/Tres"))
 
-        Assert.Equal({"CenterMap(-33.6,-70.8)"}, MainWindow.MapCalls(Sub() Menu(f, "MapaToolStripMenuItem_Click")))
-        Assert.Equal({"No Picture available for outlet 3"}, Modals(Sub() Menu(f, "FotoToolStripMenuItem_Click")))
+        Assert.Equal({"CenterMap(-33.6,-70.8)"}, MainWindow.MapCalls(Sub() Click(f, "MapaToolStripMenuItem_Click")))
+        Assert.Equal({"No Picture available for outlet 3"}, Modals(Sub() Click(f, "FotoToolStripMenuItem_Click")))
         ' Datos picks the one-pager by market name.
-        Menu(f, "DatosToolStripMenuItem_Click")
-        Assert.EndsWith("- 3", Opened(Of frmOnePAGER_JP)().Text)
+        Click(f, "DatosToolStripMenuItem_Click")
+        Assert.EndsWith("- 3", OpenForm(Of frmOnePAGER_JP)().Text)
 
-        Menu(f, "ToolStripMenuItem1_Click")
+        Click(f, "ToolStripMenuItem1_Click")
         Dim r2 = Node(f, "REGIONS - BASE CASE", "R2")
         r2.Checked = True
         Assert.True(Node(f, "REGIONS - BASE CASE", "R2", "SHELL", "2/Dos").Checked)
-        Assert.Equal({"ShowMarkersTree()"}, MainWindow.MapCalls(Sub() Menu(f, "ViewSelectionToolStripMenuItem_Click")))
+        Assert.Equal({"ShowMarkersTree()"}, MainWindow.MapCalls(Sub() Click(f, "ViewSelectionToolStripMenuItem_Click")))
         Assert.Equal(" ( OUTL.OUTL_ID = 2 Or OUTL.OUTL_ID = 2 )", Utilities.gTreeCheckNodeWhere)
         ' The page calls back form1.ShowMarkersTree, which reloads only the checked outlets.
         fo.ShowMarkersTree()
@@ -194,8 +170,8 @@ Public Class AnalysisJobsTests
         Assert.Contains("Active Region", fo.Text)
 
         r2.Checked = False
-        Assert.Equal({"No nodes selected"}, Modals(Sub() Menu(f, "ViewSelectionToolStripMenuItem_Click")))
-        Menu(f, "ToolStripMenuItem2_Click")
+        Assert.Equal({"No nodes selected"}, Modals(Sub() Click(f, "ViewSelectionToolStripMenuItem_Click")))
+        Click(f, "ToolStripMenuItem2_Click")
         Assert.False(r2.TreeView.CheckBoxes)
     End Sub
 
@@ -203,7 +179,7 @@ Public Class AnalysisJobsTests
     Public Sub Analysis_shows_brand_shares_of_base_case_and_projects_a_brand_list_and_one_outlet()
         Dim db = "drare_h8_analysis"
         Dim fo = Open(db, fill:=Sub() FillOutlets(db))
-        Menu(fo, "AnalisysToolStripMenuItem_Click")
+        Click(fo, "AnalisysToolStripMenuItem_Click")
         Dim f = OpenedTree(Of frmTreeViewAnalysis)()
         Assert.Equal("TEST MARKET", f.Text)
 
@@ -241,21 +217,21 @@ Public Class AnalysisJobsTests
             b.Save(photos & "3A.JPG", Drawing.Imaging.ImageFormat.Jpeg)
         End Using
         Utilities.Photos_Dir = photos
-        Menu(fo, "AnalisysToolStripMenuItem_Click")
+        Click(fo, "AnalisysToolStripMenuItem_Click")
         Dim f = OpenedTree(Of frmTreeViewAnalysis)()
         ClickNode(f, Node(f, "TEST MARKET - BASE CASE", "MARKET", "1/Uno"))
         ClickNode(f, Node(f, "TEST MARKET - BASE CASE", "ESSO", "3/Tres"), MouseButtons.Right)
 
-        Assert.Equal({"CenterMap(-33.6,-70.8)"}, MainWindow.MapCalls(Sub() Menu(f, "MapaToolStripMenuItem_Click")))
-        Menu(f, "FotoToolStripMenuItem_Click")
-        Assert.Equal("PHOTOS OF OUTL (3)", Opened(Of MyPhotos)().Text)
+        Assert.Equal({"CenterMap(-33.6,-70.8)"}, MainWindow.MapCalls(Sub() Click(f, "MapaToolStripMenuItem_Click")))
+        Click(f, "FotoToolStripMenuItem_Click")
+        Assert.Equal("PHOTOS OF OUTL (3)", OpenForm(Of MyPhotos)().Text)
         ' LAGAS has the LatAm gas one-pager, as everywhere else in the program.
-        Menu(f, "DatosToolStripMenuItem_Click")
-        Assert.EndsWith("- 3", Opened(Of frmOnePAGERgasLat)().Text)
+        Click(f, "DatosToolStripMenuItem_Click")
+        Assert.EndsWith("- 3", OpenForm(Of frmOnePAGERgasLat)().Text)
 
-        Menu(f, "ToolStripMenuItem1_Click")
+        Click(f, "ToolStripMenuItem1_Click")
         Node(f, "TEST MARKET - PROJECTS", "ESSO").Checked = True
-        Assert.Equal({"ShowMarkersTree()"}, MainWindow.MapCalls(Sub() Menu(f, "ViewSelectionToolStripMenuItem_Click")))
+        Assert.Equal({"ShowMarkersTree()"}, MainWindow.MapCalls(Sub() Click(f, "ViewSelectionToolStripMenuItem_Click")))
         Assert.Equal(" ( OUTL.OUTL_ID = 3 )", Utilities.gTreeCheckNodeWhere)
     End Sub
 
@@ -266,8 +242,8 @@ Public Class AnalysisJobsTests
                 FillOutlets(db)
                 TestDb.Exec(db, "INSERT INTO OUTL_LABEL (NAMEID, English) VALUES ('OUTL_NAME', 'Name'), ('P1_BR_NAME', 'Brand')")
             End Sub)
-        Menu(fo, "SQLQueryToolStripMenuItem_Click")
-        Dim f = Opened(Of frmQueryGenerator)()
+        Click(fo, "SQLQueryToolStripMenuItem_Click")
+        Dim f = OpenForm(Of frmQueryGenerator)()
         Dim box = Function(name As String) CType(Member(f, name), Control)
         CType(box("Selectable"), ComboBox).SelectedIndex = 0
         Dim fields = CType(box("SelectItems"), ComboBox)
@@ -276,33 +252,33 @@ Public Class AnalysisJobsTests
         box("Where_str").Text = "OUTL_ID < 3"
         Assert.Equal("OUTL|OUTL_NAME as 'Name', P1_BR_NAME as 'Brand'", box("From_str").Text & "|" & box("Select_str").Text)
 
-        Menu(f, "Button3_Click")
+        Click(f, "Button3_Click")
         Dim t = CType(CType(box("DataGridView1"), DataGridView).DataSource, DataTable)
         Assert.Equal("Uno|SHELL", Row(t, "Uno", 2))
         Assert.Equal(2, t.Rows.Count)
-        Assert.Equal({"Syntax is okay"}, Modals(Sub() Menu(f, "Button2_Click")))
+        Assert.Equal({"Syntax is okay"}, Modals(Sub() Click(f, "Button2_Click")))
 
-        Assert.Equal({"Form|Name:"}, Modals(Sub() Menu(f, "Button2_Click_1"), Sub(b) Typed(b, "Two")))
+        Assert.Equal({"Form|Name:"}, Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "Two")))
         Dim saved = Function() TestDb.Query(db, "SELECT * FROM QUERIES")
         Assert.Equal("1|Two|OUTL_NAME as 'Name', P1_BR_NAME as 'Brand'|OUTL|OUTL_ID < 3||", Vals(saved().Rows(0), 7))
 
-        Menu(f, "butNew_Click")
+        Click(f, "butNew_Click")
         Assert.Equal("", box("Select_str").Text & box("From_str").Text & box("Where_str").Text)
         ' Load picks a saved query in frmQueryLoad.
-        Assert.Equal({"frmQueryLoad|Load Query"}, Modals(Sub() Menu(f, "Button1_Click"), Sub(l)
+        Assert.Equal({"frmQueryLoad|Load Query"}, Modals(Sub() Click(f, "Button1_Click"), Sub(l)
                 CType(Member(l, "ComboBox1"), ComboBox).SelectedValue = "1"
-                Menu(l, "Button1_Click")
+                Click(l, "Button1_Click")
             End Sub))
         Assert.Equal(1, Utilities.LoadQueryID)
         Assert.Equal("OUTL_ID < 3", box("Where_str").Text)
 
         ' Saving a loaded query overwrites it once the user agrees.
         box("Where_str").Text = "OUTL_ID > 1"
-        Assert.Equal({"you want to override the loaded query?"}, Modals(Sub() Menu(f, "Button2_Click_1"), Sub(b) b.DialogResult = DialogResult.Yes))
+        Assert.Equal({"you want to override the loaded query?"}, Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) b.DialogResult = DialogResult.Yes))
         Assert.Equal(1, saved().Rows.Count)
         Assert.Equal("OUTL_ID > 1", saved().Rows(0)("where"))
 
-        Menu(f, "Button4_Click")
+        Click(f, "Button4_Click")
         Assert.Equal("", box("Select_str").Text & box("Where_str").Text)
         Assert.Null(CType(box("DataGridView1"), DataGridView).DataSource)
     End Sub
@@ -312,14 +288,14 @@ Public Class AnalysisJobsTests
         Dim db = "drare_h8_query2"
         Dim fo = Open(db, fill:=Sub() TestDb.Exec(db, "INSERT INTO QUERIES VALUES (4, 'Two', 'OUTL_ID', 'OUTL', '', '', '')"))
         Utilities.LoadQueryID = 0
-        Menu(fo, "SQLQueryToolStripMenuItem_Click")
-        Dim f = Opened(Of frmQueryGenerator)()
+        Click(fo, "SQLQueryToolStripMenuItem_Click")
+        Dim f = OpenForm(Of frmQueryGenerator)()
         CType(Member(f, "Select_str"), Control).Text = "OUTL_NAME"
         CType(Member(f, "From_str"), Control).Text = "OUTL"
         Assert.Equal({"Form|Name:", "This name already exists, you want to replace it?"},
-                     Modals(Sub() Menu(f, "Button2_Click_1"), Sub(b) Typed(b, "Two"), Sub(b) b.DialogResult = DialogResult.Yes))
+                     Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "Two"), Sub(b) b.DialogResult = DialogResult.Yes))
         Assert.Equal("4|Two|OUTL_NAME", Vals(TestDb.Query(db, "SELECT * FROM QUERIES").Rows(0), 3))
-        Assert.Equal("Do not leave this field empty", Modals(Sub() Menu(f, "Button2_Click_1"), Sub(b) Typed(b, "")).Last())
+        Assert.Equal("Do not leave this field empty", Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "")).Last())
         Assert.Equal(1, TestDb.Query(db, "SELECT * FROM QUERIES").Rows.Count)
     End Sub
 
@@ -335,7 +311,7 @@ Public Class AnalysisJobsTests
         Utilities.Language = "French"
         Dim saved As List(Of String) = Nothing
         Try
-            Modals(Sub() Menu(fo, "TranslationsToolStripMenuItem_Click"), Sub(f)
+            Modals(Sub() Click(fo, "TranslationsToolStripMenuItem_Click"), Sub(f)
                 ' As the user edits in French (Française): CellBeginEdit marks the row, the value goes in; one text is new.
                 Dim edit = Sub(name As String, col As Integer, r As Integer, value As String)
                     MainWindow.Run(f, name & "_CellBeginEdit", Nothing, New DataGridViewCellCancelEventArgs(col, r))
@@ -346,7 +322,7 @@ Public Class AnalysisJobsTests
                 edit("DataGridView1", 2, 1, "Outils")
                 edit("DataGridViewLabels", 1, 0, "Nom")
                 edit("DataGridViewLK", 2, 0, "Essence")
-                saved = Modals(Sub() Menu(f, "Button1_Click"))
+                saved = Modals(Sub() Click(f, "Button1_Click"))
             End Sub)
         Finally
             DrareDor.My.MySettings.Default.Setting_Language = "English"
@@ -367,7 +343,7 @@ Public Class AnalysisJobsTests
         Directory.CreateDirectory(dir)
         File.Delete(dir & "Quality_Control_Run.CSV")
         DrareDor.My.MySettings.Default.SettingPermissFolder = dir
-        Assert.Equal({"Error cheched has finished."}, Modals(Sub() Menu(fo, "MarketQualityControlToolStripMenuItem_Click")))
+        Assert.Equal({"Error cheched has finished."}, Modals(Sub() Click(fo, "MarketQualityControlToolStripMenuItem_Click")))
         Return File.ReadAllLines(dir & "Quality_Control_Run.CSV")
     End Function
 
@@ -415,9 +391,9 @@ Public Class AnalysisJobsTests
                     TestDb.Exec(db, "INSERT INTO TEST (lat, lon) VALUES (" & p & ")")
                 Next
             End Sub)
-        Dim calls = CallsUntilNothingArg(Sub() Menu(fo, "ConcaxHullToolStripMenuItem_Click"))
+        Dim calls = MainWindow.MapCalls(Sub() Click(fo, "ConcaxHullToolStripMenuItem_Click"))
         ' Four corner points per row; each group of three rows is one cluster of its own.
-        Dim t = Grid(Opened(Of FormTest)())
+        Dim t = Grid(OpenForm(Of FormTest)())
         Assert.Equal(Enumerable.Range(1, 24), t.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("Point"))))
         Dim clusters = Function(first As Integer) t.Rows.Cast(Of DataRow).Skip(first).Take(12).Where(Function(r) r("Type").ToString() <> "Noise").Select(Function(r) CInt(r("ClusterID"))).Distinct()
         Assert.Equal({1}, clusters(0))
@@ -432,7 +408,7 @@ Public Class AnalysisJobsTests
     Public Sub Distances_asks_the_map_for_a_route_whose_callbacks_show_it_and_finish()
         Dim fo = Open("drare_h8_dist")
         ' obtenerRutaPoints is padded with Nothing, which Mono's InvokeScript refuses before the engine sees it.
-        Dim ex = Assert.Throws(Of TargetInvocationException)(Sub() Menu(fo, "DistancesToolStripMenuItem_Click"))
+        Dim ex = Assert.Throws(Of TargetInvocationException)(Sub() Click(fo, "DistancesToolStripMenuItem_Click"))
         Assert.IsType(Of NullReferenceException)(ex.InnerException)
         ' As the page calls back with the route, then for the next pair: none is left.
         Assert.Equal({"12.3 km", "finished"}, Modals(Sub()
@@ -448,7 +424,7 @@ Public Class AnalysisJobsTests
                 TestDb.AddOutlet(db, 1, "Uno", "SHELL", -33.4, -70.6)
                 TestDb.Exec(db, "INSERT INTO OUTL2 (OUTL_ID, ID, OUTL_NAME, P1_BR_NAME, P1_VOL) VALUES (7, 70, 'Siete', 'ESSO', 250)")
             End Sub)
-        Assert.Equal({"done"}, Modals(Sub() Menu(fo, "MigrarFromOUTLbkpToOUTlToolStripMenuItem_Click")))
+        Assert.Equal({"done"}, Modals(Sub() Click(fo, "MigrarFromOUTLbkpToOUTlToolStripMenuItem_Click")))
         Dim t = TestDb.Query(db, "SELECT OUTL_ID, ID, OUTL_NAME, P1_BR_NAME, P1_VOL FROM OUTL ORDER BY OUTL_ID")
         Assert.Equal(2, t.Rows.Count)
         Assert.Equal("7||Siete|ESSO|250", Vals(t.Rows(1), 5))

@@ -41,4 +41,38 @@ Public Module MainWindow
         Dim m = fo.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
         Return m.Invoke(fo, args)
     End Function
+
+    ''' <summary>Clicks a menu item or button of a window through its handler.</summary>
+    Public Sub Click(f As Object, handler As String)
+        Run(f, handler, Nothing, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>The window of that type opened last, or Nothing.</summary>
+    Public Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
+    End Function
+
+    ''' <summary>A control or field of a window, by name.</summary>
+    Public Function Member(o As Object, name As String) As Object
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+        Dim p = o.GetType().GetProperty(name, flags)
+        If p IsNot Nothing Then Return p.GetValue(o)
+        Return o.GetType().GetField(name, flags).GetValue(o)
+    End Function
+
+    ''' <summary>
+    ''' Runs a job up to its map call padded with Nothing, which Mono's HtmlDocument.InvokeScript refuses
+    ''' with NullReferenceException before the engine sees it (Mono's limitation, not the program's),
+    ''' and gives the map calls made before it.
+    ''' </summary>
+    Public Function UpToPaddedMapCall(job As Action) As List(Of String)
+        Dim ex As Exception = Nothing
+        Dim calls = MapCalls(Sub() ex = Record.Exception(job))
+        While TypeOf ex Is Reflection.TargetInvocationException
+            ex = ex.InnerException
+        End While
+        Assert.IsType(Of NullReferenceException)(ex)
+        Assert.Contains("HtmlDocument.InvokeScript", ex.StackTrace)
+        Return calls
+    End Function
 End Module

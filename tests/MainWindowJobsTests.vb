@@ -34,30 +34,6 @@ Public Class MainWindowJobsTests
         Settings.Catalogue_Host = "localhost"
     End Sub
 
-    ''' <summary>
-    ''' Runs a job that reaches a page call padded with Nothing, which Mono's HtmlDocument.InvokeScript
-    ''' refuses with a NullReferenceException; returns the map calls sent before it.
-    ''' </summary>
-    Private Shared Function UpToMono(job As Action) As List(Of String)
-        Dim stopped = False
-        Dim calls = MainWindow.MapCalls(Sub()
-                                            Try
-                                                job()
-                                            Catch ex As Exception When MonoNull(ex)
-                                                stopped = True
-                                            End Try
-                                        End Sub)
-        Assert.True(stopped, "the job was expected to reach a page call padded with Nothing")
-        Return calls
-    End Function
-
-    Private Shared Function MonoNull(ex As Exception) As Boolean
-        While TypeOf ex Is Reflection.TargetInvocationException
-            ex = ex.InnerException
-        End While
-        Return TypeOf ex Is NullReferenceException AndAlso ex.StackTrace.Contains("HtmlDocument.InvokeScript")
-    End Function
-
     ''' <summary>The arguments of a map call as printed, without quotes.</summary>
     Private Shared Function Args(c As String) As String()
         Dim inner = c.Substring(c.IndexOf("("c) + 1, c.LastIndexOf(")"c) - c.IndexOf("("c) - 1)
@@ -107,10 +83,6 @@ Public Class MainWindowJobsTests
         Next
     End Function
 
-    Private Shared Function OpenOf(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
-    End Function
-
     <Fact>
     Public Sub Picking_an_outlet_centres_the_map_and_one_without_coordinates_asks_to_plot_it()
         Dim fo = Open("pick")
@@ -133,11 +105,11 @@ Public Class MainWindowJobsTests
     Public Sub Layer_boxes_switch_the_label_field_and_the_traffic_menu()
         Dim fo = Open("layers")
         ' The label field follows Labels before the page is told (ToggleOUTL).
-        UpToMono(Sub() fo.Labels.Checked = True)
+        UpToPaddedMapCall(Sub() fo.Labels.Checked = True)
         Assert.True(fo.cboLabel.Enabled)
-        UpToMono(Sub() fo.Labels.Checked = False)
+        UpToPaddedMapCall(Sub() fo.Labels.Checked = False)
         Assert.False(fo.cboLabel.Enabled)
-        UpToMono(Sub() fo.chTraffic.Checked = True)
+        UpToPaddedMapCall(Sub() fo.chTraffic.Checked = True)
         Assert.True(fo.UpdateFlujosToolStripMenuItem.Available)
         fo.Dispose()
     End Sub
@@ -159,7 +131,7 @@ Public Class MainWindowJobsTests
         ' Theme on keeps Volume; 10..50 (30 has no position) fall in one class each, highest first.
         calls = MainWindow.MapCalls(Sub() fo.chbThematichMarker.Checked = True)
         Assert.Equal({"Uno|5|2", "Dos|4|2", "Cuatro|2|2", "Cinco|1|2"}, Pushed(calls).Select(Function(a) a(2) & "|" & a(4) & "|" & a(10)))
-        Dim legend = OpenOf(Of frmThematic)()
+        Dim legend = OpenForm(Of frmThematic)()
         Assert.Equal("Theme Variable: Volume", legend.Text)
         Assert.Equal({"> 40", "> 30 And <= 40", "> 20 And <= 30", "> 10 And <= 20", "<= 10"}, {legend.lbl1.Text, legend.lbl2.Text, legend.lbl3.Text, legend.lbl4.Text, legend.lbl5.Text})
         Assert.StartsWith("Add_Markers_mgr(", calls.Last())
@@ -199,7 +171,7 @@ Public Class MainWindowJobsTests
             Assert.Equal("DORVANEX2", Settings.Setting_last_Map)
             fo.MapView.Text = "ROAD"
             fo.ComboIconOUTL.SelectedIndex = -1
-            calls = UpToMono(Sub() MainWindow.Run(fo, "webBrowser_DocumentCompleted", Nothing, Nothing))
+            calls = UpToPaddedMapCall(Sub() MainWindow.Run(fo, "webBrowser_DocumentCompleted", Nothing, Nothing))
             Assert.Equal({"Settings_Cluster_Zoom(12)", "Setting_Label_Zoom(14)", "CenterMap(-33.5,-70.75,14)", "SetMapType(5)"}, calls.Take(4))
             Assert.Equal("CenterMap(-33.25,-70.5,14)", calls.Last())
         Finally
@@ -216,14 +188,14 @@ Public Class MainWindowJobsTests
         Dim calls = MainWindow.MapCalls(Sub() fo.cboActions.Text = "Data")
         Assert.Equal("Push_Add_Perimeter(0,0.621371192237334,Blue,0,0.25,0,0,0,0)", calls.Single().Replace("""", ""))
         MainWindow.Run(fo, "butOpen_Click", Nothing, EventArgs.Empty)
-        Dim pager = OpenOf(Of frmOnePAGERgasLat)()
+        Dim pager = OpenForm(Of frmOnePAGERgasLat)()
         Assert.Equal("Outlet Data - 601", pager.Text)
         Assert.Contains(pager.dgvData.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells(0).Value = "OUTL_NAME" AndAlso r.Cells(1).Value = "Uno")
         pager.Close()
 
         ' A marker click with Data: that outlet's one-pager, on top for a second.
         fo.OUTL_Run_Action(602, "Dos")
-        pager = OpenOf(Of frmOnePAGERgasLat)()
+        pager = OpenForm(Of frmOnePAGERgasLat)()
         Assert.Equal("Outlet Data - 602", pager.Text)
         Assert.True(pager.TopMost)
         TestDb.Pump(13)
@@ -236,9 +208,9 @@ Public Class MainWindowJobsTests
         calls = MainWindow.MapCalls(Sub() fo.cboActions.Text = "Relocate")
         Assert.Equal({"INI_BOUNDERIES()", "Push_Add_Perimeter(0,0.621371192237334,Blue,0,0.25,0,0,0,1)"}, calls.Select(Function(c) c.Replace("""", "")))
         seen = Dialogs(Sub(f) f.DialogResult = DialogResult.Yes)
-        UpToMono(Sub() MainWindow.Run(fo, "butOpen_Click", Nothing, EventArgs.Empty))
+        UpToPaddedMapCall(Sub() MainWindow.Run(fo, "butOpen_Click", Nothing, EventArgs.Empty))
         Assert.Contains("re-locate this store? 601 / Uno", seen.Single())
-        UpToMono(Sub() fo.addNewPoint("-33.45", "-70.65"))
+        UpToPaddedMapCall(Sub() fo.addNewPoint("-33.45", "-70.65"))
         Dim r1 = Row("actions", "SELECT LATY_NUM, LONX_NUM FROM OUTL WHERE OUTL_ID = 601")
         Assert.Equal({-33.45, -70.65, -33.45}, {r1(0), r1(1), fo.Latitudes(0)})
 
@@ -246,12 +218,12 @@ Public Class MainWindowJobsTests
         Try
             Settings.TA_Source = "1"
             MainWindow.MapCalls(Sub() fo.cboActions.Text = "T.A.")
-            calls = UpToMono(Sub() fo.OUTL_Run_Action(601, "Uno"))
+            calls = UpToPaddedMapCall(Sub() fo.OUTL_Run_Action(601, "Uno"))
             Assert.Equal(8, calls.Count)
             Assert.Equal({"-33.4505", "-70.6505", "0"}, Args(calls(0)))
             Assert.Equal({"-33.2495", "-70.4995", "1"}, Args(calls(5)))
             ' No CR rows: only the plain perimeter (TAwithoutCR).
-            Assert.Empty(UpToMono(Sub() fo.OUTL_Run_Action(602, "Dos")))
+            Assert.Empty(UpToPaddedMapCall(Sub() fo.OUTL_Run_Action(602, "Dos")))
         Finally
             ResetSettings()
         End Try
@@ -269,8 +241,8 @@ Public Class MainWindowJobsTests
 
         ' The New Outlet box arms the page (boundaries, NewOUTL); the page's click stores the point.
         seen = Dialogs(AddressOf Shut, AddressOf Shut)
-        UpToMono(Sub() fo.chbNewOUTL.Checked = True)
-        UpToMono(Sub() fo.addNewPointOUTL("-33.45", "-70.65"))
+        UpToPaddedMapCall(Sub() fo.chbNewOUTL.Checked = True)
+        UpToPaddedMapCall(Sub() fo.addNewPointOUTL("-33.45", "-70.65"))
         Assert.StartsWith("frmOnePAGERgasLat|Outlet Data - 605|", seen(1))
         Dim r = Row("newoutl", "SELECT LATY_NUM, LONX_NUM FROM OUTL WHERE OUTL_ID = 605")
         Assert.Equal(-33.45, CDbl(r(0)), 4)
@@ -278,7 +250,7 @@ Public Class MainWindowJobsTests
         Assert.False(fo.chbNewOUTL.Checked)
         Assert.Equal("605 / ", Items(fo.ComboIconOUTL)(4))
 
-        UpToMono(Sub() fo.chbDragOUTL.Checked = True)
+        UpToPaddedMapCall(Sub() fo.chbDragOUTL.Checked = True)
         fo.Save_OUTL_Moved(601, "-33.41", "-70.61")
         r = Row("newoutl", "SELECT LATY_NUM, LONX_NUM, MOVED FROM OUTL WHERE OUTL_ID = 601")
         Assert.Equal({-33.41, -70.61, 1}, {r(0), r(1), CInt(r(2))})
@@ -373,7 +345,7 @@ Public Class MainWindowJobsTests
         fo.ComboIconOUTL.SelectedIndex = 0
         MainWindow.MapCalls(Sub() fo.cboActions.Text = "Photo")
         MainWindow.Run(fo, "butOpen_Click", Nothing, EventArgs.Empty)
-        Dim ph = OpenOf(Of MyPhotos)()
+        Dim ph = OpenForm(Of MyPhotos)()
         Assert.Equal("PHOTOS OF OUTL (601)", ph.Text)
         Assert.Equal(10, ph.PictureBox1.Image.Width)
         TestDb.Pump(35)
@@ -438,7 +410,7 @@ Public Class MainWindowJobsTests
         Assert.Equal("Bolicho", Args(calls(1))(2))
         Assert.Equal({"651 / Bolicho"}, Items(fo.ComboIconOUTL))
         fo.tsmNew.PerformClick()
-        Dim pager = OpenOf(Of frmOnePagerOil)()
+        Dim pager = OpenForm(Of frmOnePagerOil)()
         Assert.Equal("Outlet Data - 652", pager.Text)
         Assert.Equal(652, Row("chile", "SELECT OUTL_ID FROM BOLICHES WHERE OUTL_ID = 652")(0))
         pager.Close()

@@ -56,10 +56,6 @@ Public Class OfficeAccountJobsTests
         End Using
     End Sub
 
-    Private Shared Function FormOf(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).Last()
-    End Function
-
     Private Shared Function NewFolder() As String
         Dim d = Path.Combine(Path.GetTempPath(), "h10-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(d)
@@ -139,7 +135,7 @@ Public Class OfficeAccountJobsTests
                                 fo.cboActions.SelectedItem = "Photo"
                             End Sub)
         MainWindow.Run(fo, "butOpen_Click", Nothing, EventArgs.Empty)
-        Dim v = FormOf(Of MyPhotos)()
+        Dim v = OpenForm(Of MyPhotos)()
         Assert.Equal("PHOTOS OF OUTL (77)", v.Text)
         Assert.Equal(40, v.PictureBox1.Image.Width)
         TestDb.Pump(35)
@@ -160,7 +156,7 @@ Public Class OfficeAccountJobsTests
         File.WriteAllText(dir & "b.csv", "1,2")
         Dim fo = MainWindow.Open(Db)
         MainWindow.Run(fo, "ZIPFilesToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-        Dim z = FormOf(Of frmZip)()
+        Dim z = OpenForm(Of frmZip)()
         TestDb.WhenShown(Sub(f) PickFiles(f, """" & dir & "a.txt"" """ & dir & "b.csv"""))
         z.Button1.PerformClick()
         Assert.Equal(2, z.ListBox1.Items.Count)
@@ -191,7 +187,7 @@ Public Class OfficeAccountJobsTests
             DrareDor.My.MySettings.Default.FTP_Host = "ftp://127.0.0.1:" & ftp.Port & "/"
             DrareDor.My.MySettings.Default.SettingPermissFolder = NewFolder()
             MainWindow.Run(fo, "FTPUploadToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-            Dim f = FormOf(Of frmFTP)()
+            Dim f = OpenForm(Of frmFTP)()
             TestDb.WhenShown(Sub(d) PickFiles(d, """" & dir & "shop.jpg"" """ & dir & "notes.txt"""))
             f.butFile.PerformClick()
             ' Full paths here hold "/", which the job warns of before it uploads all the same.
@@ -242,7 +238,7 @@ Public Class OfficeAccountJobsTests
     Public Sub About_shows_the_program_name_and_version()
         Dim fo = MainWindow.Open(Db)
         MainWindow.Run(fo, "AboutToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-        Dim a = FormOf(Of frmAbout)()
+        Dim a = OpenForm(Of frmAbout)()
         Assert.Equal(Utilities.ApplicationName, a.Label1.Text)
         Assert.Equal("Version " & Application.ProductVersion, a.Label2.Text)
         a.Button1.PerformClick()

@@ -37,9 +37,9 @@ Public Class PriceAreaJobsTests
 
     ''' <summary>Runs a menu handler of the main window and returns the window it opened.</summary>
     Private Shared Function Opened(Of T As Form)(fo As form1, handler As String) As T
-        MainWindow.Run(fo, handler, Nothing, EventArgs.Empty)
+        Click(fo, handler)
         TestDb.Pump(1)
-        Return Application.OpenForms.OfType(Of T)().Last()
+        Return OpenForm(Of T)()
     End Function
 
     ''' <summary>Price Areas ▸ Show.</summary>
@@ -49,20 +49,8 @@ Public Class PriceAreaJobsTests
         Return f
     End Function
 
-    ''' <summary>A control or field of a window (Friend or Private).</summary>
-    Private Shared Function C(f As Object, name As String) As Object
-        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
-        Dim p = f.GetType().GetProperty(name, flags)
-        If p IsNot Nothing Then Return p.GetValue(f)
-        Return f.GetType().GetField(name, flags).GetValue(f)
-    End Function
-
-    Private Shared Sub Click(f As Object, name As String)
-        MainWindow.Run(f, name, Nothing, EventArgs.Empty)
-    End Sub
-
     Private Shared Sub NodeClick(f As Form, node As TreeNode, button As MouseButtons)
-        MainWindow.Run(f, "TreeView1_NodeMouseClick", C(f, "TreeView1"), New TreeNodeMouseClickEventArgs(node, button, 1, 0, 0))
+        MainWindow.Run(f, "TreeView1_NodeMouseClick", Member(f, "TreeView1"), New TreeNodeMouseClickEventArgs(node, button, 1, 0, 0))
     End Sub
 
     ''' <summary>Runs a job, answers the modal window it opens and returns what it showed (Nothing if none opened).</summary>
@@ -73,19 +61,8 @@ Public Class PriceAreaJobsTests
         Return shown().FirstOrDefault()
     End Function
 
-    ''' <summary>
-    ''' Mono's HtmlDocument.InvokeScript throws NullReferenceException when an argument is Nothing
-    ''' (these map calls pad with Nothing); the job's steps before that call are what is checked.
-    ''' </summary>
-    Private Shared Sub UpToNothingArg(job As Action)
-        Try
-            job()
-        Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is NullReferenceException
-        End Try
-    End Sub
-
     Private Shared Function Curves(f As Object) As String()
-        Return CType(C(f, "zg1").GraphPane.CurveList, IEnumerable).Cast(Of Object).Select(Function(cv) CStr(cv.Label.Text)).ToArray()
+        Return CType(Member(f, "zg1").GraphPane.CurveList, IEnumerable).Cast(Of Object).Select(Function(cv) CStr(cv.Label.Text)).ToArray()
     End Function
 
     Private Shared Function Yes() As Action(Of Form)
@@ -128,7 +105,7 @@ Public Class PriceAreaJobsTests
     Public Sub Show_lists_the_zones_and_draws_a_zones_outline_and_an_outlets_competitor_set()
         Dim fo = Open()
         Dim f = OpenShow(fo)
-        Dim root As TreeNode = C(f, "TreeView1").Nodes(0)
+        Dim root As TreeNode = Member(f, "TreeView1").Nodes(0)
         Assert.Equal("TEST MARKET", root.Text)
         Assert.Equal({"Zone 1", "Zone 2"}, root.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         Assert.Equal({"1 / Uno", "2 / Dos"}, root.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
@@ -150,14 +127,14 @@ Public Class PriceAreaJobsTests
     Public Sub Show_charts_the_market_price_trend_of_the_own_brand_and_each_competitor_brand()
         Dim fo = Open()
         Dim f = OpenShow(fo)
-        Assert.Equal(Nothing, Said(Sub() NodeClick(f, C(f, "TreeView1").Nodes(0), MouseButtons.Left)))
+        Assert.Equal(Nothing, Said(Sub() NodeClick(f, Member(f, "TreeView1").Nodes(0), MouseButtons.Left)))
         Assert.Equal({"Price TERPEL (2)", "ACCEL(1)", "ESSO(1)", "SHELL(2)"}, Curves(f))
-        Dim pane = C(f, "zg1").GraphPane
+        Dim pane = Member(f, "zg1").GraphPane
         Assert.Equal(4, pane.CurveList(0).Points.Count)
         Assert.Equal(705.0, pane.CurveList(0).Points(3).Y)
         Assert.Equal(730.0 + 720.0, pane.CurveList(3).Points(0).Y * 2)
         Assert.Equal("Price Trend & Performance - TEST MARKET - Gasoline 93", pane.Title.Text)
-        Assert.Equal("ESSO", C(f, "KC2").Text)
+        Assert.Equal("ESSO", Member(f, "KC2").Text)
         f.Close()
         fo.Dispose()
     End Sub
@@ -168,11 +145,11 @@ Public Class PriceAreaJobsTests
         Dim f = OpenShow(fo)
         Assert.Equal(Nothing, Said(Sub() fo.PriceShowSelected("OUTL_ID=1 or OUTL_ID=11 or OUTL_ID=12 or ", 1, "TERPEL")))
         Assert.Equal({"Price TERPEL (1)", "ESSO(1)", "SHELL(1)"}, Curves(f))
-        Assert.Equal(720.0, C(f, "zg1").GraphPane.CurveList(2).Points(0).Y)
+        Assert.Equal(720.0, Member(f, "zg1").GraphPane.CurveList(2).Points(0).Y)
 
         Assert.Equal(Nothing, Said(Sub() fo.PriceShowSelected("OUTL_ID=11 or OUTL_ID=12 or ", 2, "1")))
         Assert.Equal({"Price TERPEL (0)", "11/Shell A", "12/Esso B"}, Curves(f))
-        Assert.Equal(700.0, C(f, "zg1").GraphPane.CurveList(0).Points(0).Y)
+        Assert.Equal(700.0, Member(f, "zg1").GraphPane.CurveList(0).Points(0).Y)
         f.Close()
         fo.Dispose()
     End Sub
@@ -181,7 +158,7 @@ Public Class PriceAreaJobsTests
     Public Sub Show_and_Show_CIAs_draw_every_zone_and_each_outlets_competitor_boxes()
         Dim fo = Open()
         Dim f = OpenShow(fo)
-        Dim root As TreeNode = C(f, "TreeView1").Nodes(0)
+        Dim root As TreeNode = Member(f, "TreeView1").Nodes(0)
         NodeClick(f, root, MouseButtons.Right)
         Dim calls = MainWindow.MapCalls(Sub() Assert.Equal(Nothing, Said(Sub() Click(f, "ShowToolStripMenuItem_Click"))))
         Assert.Equal("PriceZonesClear()", calls(0))
@@ -197,7 +174,7 @@ Public Class PriceAreaJobsTests
         Assert.Equal("PriceZonesShow(3,0,""CI ID 2"",""#FF0000"")", calls(18))
 
         NodeClick(f, root, MouseButtons.Right)
-        calls = MainWindow.MapCalls(Sub() UpToNothingArg(Sub() Click(f, "ShowCIAsToolStripMenuItem_Click")))
+        calls = UpToPaddedMapCall(Sub() Click(f, "ShowCIAsToolStripMenuItem_Click"))
         Assert.Equal("PriceZonesClear()", calls(0))
         Assert.Equal(1 + 8, calls.Count) ' outlet 1's boxes, then PriceZonesShow with a fifth, Nothing, slot
         f.Close()
@@ -208,11 +185,11 @@ Public Class PriceAreaJobsTests
     Public Sub Adjust_saves_edited_rows_and_new_rows_of_the_outlets_competitor_set()
         Dim fo = Open()
         Dim sz = OpenShow(fo)
-        NodeClick(sz, C(sz, "TreeView1").Nodes(0).Nodes(0).Nodes(0), MouseButtons.Right)
+        NodeClick(sz, Member(sz, "TreeView1").Nodes(0).Nodes(0).Nodes(0), MouseButtons.Right)
         Click(sz, "AdjustToolStripMenuItem_Click")
         Dim f = Application.OpenForms.OfType(Of frmPricesAdjust)().Last()
         Assert.EndsWith(" - 1 / Uno", f.Text)
-        Dim grid As DataGridView = C(f, "DataGridView1")
+        Dim grid As DataGridView = Member(f, "DataGridView1")
         Assert.Equal({11, 12, 1}, Enumerable.Range(0, 3).Select(Function(i) CInt(grid.Rows(i).Cells("Competitor_id").Value)))
         Dim edited = Sub(row As Integer)
                          MainWindow.Run(f, "DataGridView1_CellEndEdit", grid, New DataGridViewCellEventArgs(1, row))
@@ -242,7 +219,7 @@ Public Class PriceAreaJobsTests
         Dim f As New frmPricesAdjust
         f.Ini_(1, "1 / Uno")
         f.Show()
-        Dim grid As DataGridView = C(f, "DataGridView1")
+        Dim grid As DataGridView = Member(f, "DataGridView1")
         Assert.Contains("delete this row", Said(Sub() MainWindow.Run(f, "DataGridView1_UserDeletingRow", grid, New DataGridViewRowCancelEventArgs(grid.Rows(1))), Yes()))
         Assert.Equal(0, TestDb.Query(Db, "SELECT * FROM PZ WHERE ID=3").Rows.Count)
 
@@ -258,15 +235,15 @@ Public Class PriceAreaJobsTests
     Public Sub Tree_tools_hide_the_tree_show_checkboxes_and_step_through_the_zones()
         Dim fo = Open()
         Dim f = OpenShow(fo)
-        Dim split As SplitContainer = C(f, "SplitContainer1")
+        Dim split As SplitContainer = Member(f, "SplitContainer1")
         Click(f, "tsbCollapse_Click")
         Assert.True(split.Panel1Collapsed)
         Click(f, "tsbCollapse_Click")
         Assert.False(split.Panel1Collapsed)
         Click(f, "tsbCheckBox_Click")
-        Assert.True(C(f, "TreeView1").CheckBoxes)
+        Assert.True(Member(f, "TreeView1").CheckBoxes)
 
-        Dim tv As TreeView = C(f, "TreeView1")
+        Dim tv As TreeView = Member(f, "TreeView1")
         Dim zones = tv.Nodes(0).Nodes
         tv.SelectedNode = zones(0)
         For Each s In {("tsbNextNode_Click", 1, "-33.49"), ("tsbPreviousNode_Click", 0, "-33.39"), ("tsbLastNode_Click", 1, "-33.49"), ("tsbFirstNode_Click", 0, "-33.39")}
@@ -283,8 +260,8 @@ Public Class PriceAreaJobsTests
         Dim fo = Open()
         TestDb.Exec(Db, "DELETE FROM PRICE WHERE DATE1 > '2024-01-08'")
         Dim f = OpenShow(fo)
-        Assert.Equal(0, C(f, "cboFrom").SelectedIndex)
-        Assert.Equal(1, C(f, "cboTO").SelectedIndex)
+        Assert.Equal(0, Member(f, "cboFrom").SelectedIndex)
+        Assert.Equal(1, Member(f, "cboTO").SelectedIndex)
         f.Close()
         fo.Dispose()
     End Sub
@@ -293,18 +270,18 @@ Public Class PriceAreaJobsTests
     Public Sub Load_draws_a_zone_then_edits_renames_saves_and_leaves_editing()
         Dim fo = Open()
         Dim f = Opened(Of frmPricesLoadZones)(fo, "LoadZonesToolStripMenuItem_Click")
-        Dim cbo As ComboBox = C(f, "cboZones"), butEdit As Button = C(f, "butEdit"), txt As TextBox = C(f, "txtEditName")
+        Dim cbo As ComboBox = Member(f, "cboZones"), butEdit As Button = Member(f, "butEdit"), txt As TextBox = Member(f, "txtEditName")
         Assert.Equal("Zona 1", cbo.Text)
-        Dim calls = MainWindow.MapCalls(Sub() UpToNothingArg(Sub() Click(f, "butLoad_Click")))
+        Dim calls = UpToPaddedMapCall(Sub() Click(f, "butLoad_Click"))
         Assert.Equal({"PriceZonesClear()", "PriceZonesChargePoints(-33.39,-70.59,0)", "PriceZonesChargePoints(-33.42,-70.59,1)", "PriceZonesChargePoints(-33.42,-70.62,2)"}, calls)
 
-        calls = MainWindow.MapCalls(Sub() UpToNothingArg(Sub() Click(f, "butEdit_Click")))
+        calls = UpToPaddedMapCall(Sub() Click(f, "butEdit_Click"))
         Assert.Equal(3, calls.Count)
         Assert.True(txt.Visible)
         Assert.Equal("Zona 1", txt.Text)
         butEdit.Text = "Save" ' set by the line after PriceZonesShow(4, ...), which Mono's throw skips
         txt.Text = "Centro"
-        UpToNothingArg(Sub() Click(f, "butEdit_Click"))
+        UpToPaddedMapCall(Sub() Click(f, "butEdit_Click"))
         Assert.Equal("Centro", TestDb.Query(Db, "SELECT Zone_Name FROM ZONES WHERE ZONE_ID=1").Rows(0)(0))
         Assert.Equal(0, TestDb.Query(Db, "SELECT * FROM ZONES_COORDINATES WHERE ZONE_ID=1").Rows.Count)
         fo.saveLatLonPriceZone(1, "-33.3", "-70.5") ' the page sends the edited outline back
@@ -326,24 +303,24 @@ Public Class PriceAreaJobsTests
     Public Sub Price_chart_plots_the_brand_matrix_outlines_a_zone_and_charts_a_map_selection()
         Dim fo = Open()
         Dim f = Opened(Of frmPricesChart)(fo, "MarketToolStripMenuItem_Click")
-        Assert.Equal("All Market", C(f, "cboLocation").Text)
-        C(f, "Producto").SelectedIndex = 0 ' the user picks the product: Mono's combo finds no "1" for Producto.SelectedValue = 1
+        Assert.Equal("All Market", Member(f, "cboLocation").Text)
+        Member(f, "Producto").SelectedIndex = 0 ' the user picks the product: Mono's combo finds no "1" for Producto.SelectedValue = 1
         Assert.Equal(Nothing, Said(Sub() Click(f, "Button1_Click")))
-        Dim pane = C(f, "zg1").GraphPane
+        Dim pane = Member(f, "zg1").GraphPane
         Assert.Equal("Price - GASOLINE - TEST MARKET", pane.Title.Text)
         Dim pts = CType(pane.CurveList, IEnumerable).Cast(Of Object).ToDictionary(Function(cv) CStr(cv.Label.Text), Function(cv) cv.Points(0).X & "/" & cv.Points(0).Y)
         Assert.Equal("2/705", pts("TERPEL"))
         Assert.Equal("2/725", pts("SHELL"))
         Assert.Equal("1/690", pts("ACCEL"))
-        Assert.Equal("SHELL: 725 (2 Sites)", MainWindow.Run(f, "MyPointValueEvent", C(f, "zg1"), pane, CType(pane.CurveList, IEnumerable).Cast(Of Object).First(Function(cv) cv.Label.Text = "SHELL"), 0))
+        Assert.Equal("SHELL: 725 (2 Sites)", MainWindow.Run(f, "MyPointValueEvent", Member(f, "zg1"), pane, CType(pane.CurveList, IEnumerable).Cast(Of Object).First(Function(cv) cv.Label.Text = "SHELL"), 0))
 
         Assert.Equal(Nothing, Said(Sub() fo.PriceChartShowSelected("OUTL_ID=1 or OUTL_ID=11 or OUTL_ID=12 or ")))
         Assert.Equal(3, Curves(f).Length)
         Assert.Equal(Nothing, Said(Sub() fo.PriceChartShowSelected("OUTL_ID=11 or OUTL_ID=13 or ")))
         Assert.Equal({"SHELL"}, Curves(f))
 
-        C(f, "cboLocation").SelectedValue = "1"
-        Dim calls = MainWindow.MapCalls(Sub() UpToNothingArg(Sub() Click(f, "Button1_Click")))
+        Member(f, "cboLocation").SelectedValue = "1"
+        Dim calls = UpToPaddedMapCall(Sub() Click(f, "Button1_Click"))
         Assert.Equal({"PriceZonesClear()", "PriceZonesChargePoints(-33.39,-70.59,0)", "PriceZonesChargePoints(-33.42,-70.59,1)", "PriceZonesChargePoints(-33.42,-70.62,2)"}, calls)
         Assert.Equal({"SHELL"}, Curves(f)) ' a zone only outlines; the chart stays
         f.Close()

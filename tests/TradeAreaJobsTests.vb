@@ -19,24 +19,8 @@ Public Class TradeAreaJobsTests
                                           End Sub)
     End Function
 
-    Private Shared Sub Click(f As Object, handler As String)
-        MainWindow.Run(f, handler, Nothing, EventArgs.Empty)
-    End Sub
-
     ''' <summary>
-    ''' Runs a job up to its map call whose arguments are padded with Nothing: Mono's
-    ''' HtmlDocument.InvokeScript throws NullReferenceException on those before the engine sees
-    ''' the call (Mono's limitation, not the program's).
-    ''' </summary>
-    Private Shared Sub UpToPaddedMapCall(job As Action)
-        Dim ex = Record.Exception(job)
-        If TypeOf ex Is Reflection.TargetInvocationException Then ex = ex.InnerException
-        Assert.IsType(Of NullReferenceException)(ex)
-        Assert.Contains("HtmlDocument.InvokeScript", ex.StackTrace)
-    End Sub
-
-    ''' <summary>
-    ''' As UpToPaddedMapCall, for a job whose form makes the padded call in its Load or FormClosed:
+    ''' As MainWindow.UpToPaddedMapCall, for a job whose form makes the padded call in its Load or FormClosed:
     ''' WinForms hands that exception to Application.ThreadException (with no handler there, Mono
     ''' leaves every later dialog unshown).
     ''' </summary>
@@ -70,10 +54,6 @@ Public Class TradeAreaJobsTests
 
     Private Shared Function Rows(sql As String) As String
         Return String.Join(";", TestDb.Query(Db, sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
-    End Function
-
-    Private Shared Function Shown(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
     End Function
 
     Private Shared Sub AddArea()
@@ -266,7 +246,7 @@ Public Class TradeAreaJobsTests
         Dim fo = Open(AddressOf AddArea)
         Utilities.AREAS_ID = 1
         Click(fo, "AnalisysToolStripMenuItem1_Click")
-        Dim t = Shown(Of frmTreeViewAnalysis)()
+        Dim t = OpenForm(Of frmTreeViewAnalysis)()
         Assert.Equal("Zona Uno", t.Text)
         Dim root = t.TreeView1.Nodes(0)
         Assert.Equal("Zona Uno - BASE CASE", root.Text)
@@ -283,7 +263,7 @@ Public Class TradeAreaJobsTests
         fo.TAShowSelected("")
         Assert.Equal(before, Application.OpenForms.Count)
         fo.TAShowSelected("OUTL_ID=1 or OUTL_ID=2 or ")
-        Dim l = Shown(Of frmTAList)()
+        Dim l = OpenForm(Of frmTAList)()
         Assert.Equal("SHELL,2,150,0,150", String.Join(";", DirectCast(l.DataGridView1.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray))))
         l.Close()
         fo.Dispose()
@@ -300,9 +280,9 @@ Public Class TradeAreaJobsTests
                           TestDb.Exec(Db, "INSERT INTO CR (FR_OUTL_ID, TO_OUTL_ID, CONV_RATE) VALUES (2, 10, 3), (3, 10, 8)")
                       End Sub)
         Click(fo, "TAAutomatitazionToolStripMenuItem_Click")
-        Dim a = Shown(Of frmTAautomatization)()
+        Dim a = OpenForm(Of frmTAautomatization)()
         Assert.Equal({"10 / Quad"}, a.ComboBox1.Items.Cast(Of DataRowView).Select(Function(r) r(1).ToString()))
-        Dim calls = MainWindow.MapCalls(Sub() UpToPaddedMapCall(Sub() Click(a, "Button1_Click")))
+        Dim calls = UpToPaddedMapCall(Sub() Click(a, "Button1_Click"))
         Assert.Equal("clearOverlayperimeterCircle()", calls(0))
         ' A box of 4 points around the outlet and around each of the 2 feeders (TA_CR_Show is padded).
         Assert.Equal(12, calls.Skip(1).Count(Function(c) c.StartsWith("PriceZonesChargePoints(")))
@@ -392,7 +372,7 @@ Public Class TradeAreaJobsTests
     Public Sub Routing_lists_the_outlets_refuses_the_same_two_and_clears_the_route()
         Dim fo = Open()
         FormUpToPaddedMapCall(Sub() Click(fo, "RoutingToolStripMenuItem_Click"))
-        Dim r = Shown(Of frmRouting)()
+        Dim r = OpenForm(Of frmRouting)()
         Assert.Equal(3, r.ComboBox1.Items.Count)
         Assert.Equal(3, r.ComboBox2.Items.Count)
         Dim seen = Chain(Ok)
@@ -409,14 +389,14 @@ Public Class TradeAreaJobsTests
         DrareDor.My.MySettings.Default.Setting_Find_Address = ""
         Dim fo = Open()
         Click(fo, "FindAddressToolStripMenuItem_Click")
-        Dim f = Shown(Of frmFindAddress)()
+        Dim f = OpenForm(Of frmFindAddress)()
         f.TextBox1.Text = "Providencia 1234"
         Assert.Equal({"ClearFindAddress()"}, MainWindow.MapCalls(Sub() Click(f, "Button2_Click")))
-        Assert.Equal({"ClearFindAddress()"}, MainWindow.MapCalls(Sub() UpToPaddedMapCall(Sub() Click(f, "Button1_Click"))))
+        Assert.Equal({"ClearFindAddress()"}, UpToPaddedMapCall(Sub() Click(f, "Button1_Click")))
         Click(f, "Button3_Click")
         Assert.Equal("Providencia 1234", DrareDor.My.MySettings.Default.Setting_Find_Address)
         Click(fo, "FindAddressToolStripMenuItem_Click")
-        f = Shown(Of frmFindAddress)()
+        f = OpenForm(Of frmFindAddress)()
         Assert.True(f.Visible)
         Assert.Equal("Providencia 1234", f.TextBox1.Text)
         f.Close()
