@@ -239,7 +239,7 @@ Partial Public Class form1
         Dim readerSettings As New XmlReaderSettings()
         readerSettings.DtdProcessing = DtdProcessing.Prohibit
         Dim p_XDocument As XDocument
-        Using kmlReader As XmlReader = XmlReader.Create("http://maps.example/boundaries/Colombia_Boundary.kml", readerSettings)
+        Using kmlReader As XmlReader = XmlReader.Create(My.Settings.Boundaries_KML, readerSettings)
             p_XDocument = XDocument.Load(kmlReader)
         End Using
         Dim wfKml As XNamespace = "http://earth.google.com/kml/2.0"

@@ -200,7 +200,7 @@ Partial Public Class form1
         ' The coordinates are loaded once and kept. The query runs again only while the cached
         ' table has no rows.
         If tabZONES_COORDINATES.Rows.Count = 0 Then
-            tabZONES_COORDINATES = BD.QueryView("select Lat, Lon, ZONE_ID from ZONES_COORDINATES where ZoneID>0", "")
+            tabZONES_COORDINATES = BD.QueryView("select Lat, Lon, ZONE_ID from ZONES_COORDINATES where ZONE_ID>0", "")
         End If
 
         TZ = BD.QueryView("select ID, Income,population,area , population/area as CrowdDensity, Lat_Ini, Lon_Ini from ZONES", "")

@@ -36,6 +36,12 @@ Public Class frmChangePassword
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
+        ' The login asks for both fields, so an empty password would lock the user out.
+        If TextBox2.Text = "" Then
+            MsgBox("Must enter all fields")
+            Exit Sub
+        End If
+
         If TextBox2.Text <> TextBox3.Text Then
             MsgBox("The new password and its confirmation do not match")
             Exit Sub

@@ -5,7 +5,8 @@ Imports DrareDor
 
 ''' <summary>
 ''' File ▸ Tree Region and File ▸ Analysis (whole market), Query ▸ Query Builder, Support ▸ Translations,
-''' and DORVANEX ▸ Market Quality Control, Concax hull, Distances and Migrar.
+''' Theme ▸ Region, and DORVANEX ▸ Market Quality Control, Concax hull, Distances, Migrar and insert
+''' boundaries from kml.
 ''' </summary>
 Public Class AnalysisJobsTests
     Implements IDisposable
@@ -428,5 +429,46 @@ Public Class AnalysisJobsTests
         Dim t = TestDb.Query(db, "SELECT OUTL_ID, ID, OUTL_NAME, P1_BR_NAME, P1_VOL FROM OUTL ORDER BY OUTL_ID")
         Assert.Equal(2, t.Rows.Count)
         Assert.Equal("7||Siete|ESSO|250", Vals(t.Rows(1), 5))
+    End Sub
+
+    <Fact>
+    Public Sub Theme_Income_draws_each_zone_from_its_coordinates()
+        Dim db = "drare_h8_theme"
+        Dim fo = Open(db, fill:=Sub()
+                TestDb.Exec(db, "INSERT INTO ZONES (ID, Income, population, area) VALUES (1, 100, 10, 1), (2, 500, 20, 1)")
+                TestDb.Exec(db, "INSERT INTO ZONES_COORDINATES (ZONE_ID, Lat, Lon) VALUES (2, -34.1, -71.1), (1, -33.1, -70.1), (1, -33.2, -70.2)")
+            End Sub)
+        ' The vertex call ZONES is padded with Nothing, which Mono's InvokeScript refuses: the vertex
+        ' it carries is the first row of the zone's view.
+        Dim calls As List(Of String) = Nothing
+        Assert.Empty(Modals(Sub() calls = UpToPaddedMapCall(Sub() Click(fo, "IncomeToolStripMenuItem1_Click"))))
+        Assert.Equal({"INI_ZONES()"}, calls)
+        Assert.Equal("-33.1|-70.1", Vals(CType(Member(fo, "tabZONES_COORDINATES"), DataTable).DefaultView(0).Row, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Insert_boundaries_from_kml_writes_the_vertices_of_each_placemark_into_area_7()
+        Dim db = "drare_h8_kml"
+        Dim fo = Open(db)
+        Dim place = Function(coordinates As String) "<Placemark><name>Zona</name><Polygon><outerBoundaryIs><LinearRing><coordinates>" & coordinates & "</coordinates></LinearRing></outerBoundaryIs></Polygon></Placemark>"
+        Dim kml = Text.Encoding.UTF8.GetBytes("<kml xmlns=""http://earth.google.com/kml/2.0""><Document><Folder>" & place("-70.1,-33.1,0 -70.2,-33.2,0") & place("-71.5,-34.5,0 -71.6,-34.6,0 -71.7,-34.5,0") & "</Folder></Document></kml>")
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim url = "http://127.0.0.1:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        free.Stop()
+        Using server As New Net.HttpListener
+            server.Prefixes.Add(url)
+            server.Start()
+            server.BeginGetContext(Sub(ar)
+                                       Dim c = server.EndGetContext(ar)
+                                       c.Response.ContentLength64 = kml.Length
+                                       c.Response.OutputStream.Write(kml, 0, kml.Length)
+                                       c.Response.Close()
+                                   End Sub, Nothing)
+            DrareDor.My.MySettings.Default.Boundaries_KML = url & "boundaries.kml"
+            Assert.Equal({"FINISHEDDD!!"}, Modals(Sub() Click(fo, "InsertBoundariesFromKmlToolStripMenuItem_Click")))
+        End Using
+        Dim t = TestDb.Query(db, "SELECT Area_ID, Lat, Lon FROM AREAS_COORDINATES ORDER BY SeqNum")
+        Assert.Equal({"7|-33.1|-70.1", "7|-33.2|-70.2", "7|-34.5|-71.5", "7|-34.6|-71.6", "7|-34.5|-71.7"}, t.Rows.Cast(Of DataRow).Select(Function(r) Vals(r, 3)))
     End Sub
 End Class

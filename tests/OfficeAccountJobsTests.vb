@@ -210,13 +210,13 @@ Public Class OfficeAccountJobsTests
     End Sub
 
     <Fact>
-    Public Sub Change_Password_stores_the_new_password_only_after_the_old_one_and_a_matching_confirmation()
+    Public Sub Change_Password_stores_the_new_password_only_after_the_old_one_and_a_matching_nonempty_confirmation()
         Dim fo = MainWindow.Open(Db)
         TestDb.AddUser(1001, "h10user", "old'pw", "ACME", Db)
         Utilities.ApplicationUserPassword = "old'pw"
         fo.setUserID(1001)
         Dim stored = Function() TestDb.Query("DORVANEX_USERS", "SELECT user_password FROM USERS WHERE USERS_ID=1001").Rows(0)(0).ToString()
-        For Each c In {({"wrong", "new", "new", "The old password is not correct"}), ({"old'pw", "new", "other", "do not match"}), ({"old'pw", "n3w\'pw", "n3w\'pw", "The password has been changed"})}
+        For Each c In {({"wrong", "new", "new", "The old password is not correct"}), ({"old'pw", "new", "other", "do not match"}), ({"old'pw", "", "", "Must enter all fields"}), ({"old'pw", "n3w\'pw", "n3w\'pw", "The password has been changed"})}
             Dim shown = TwoShown(Sub(f)
                                      Dim p = DirectCast(f, frmChangePassword)
                                      p.TextBox1.Text = c(0)

@@ -200,6 +200,16 @@ Namespace My
                 Me("FTP_Host") = value
             End Set
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("http://maps.example/boundaries/Colombia_Boundary.kml")>
+        Public Property Boundaries_KML() As String
+            Get
+                Return CType(Me("Boundaries_KML"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("Boundaries_KML") = value
+            End Set
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
