@@ -200,7 +200,7 @@ Module BD
     ''' <summary>
     ''' Uses s, the string from the most recent Connect, so some other call must have connected
     ''' first. The command builder derives INSERT, UPDATE and DELETE statements from "Select * from
-    ''' TableName", which needs a primary key in the result. Errors only reach the console.
+    ''' TableName", which needs a primary key in the result. Errors are shown in a message box.
     ''' </summary>
     Public Sub UpdateDatasetToMysqlTable(ByVal myds As DataSet, ByVal TableName As String)
         Dim myConnection As New MySql.Data.MySqlClient.MySqlConnection(s)
@@ -215,7 +215,7 @@ Module BD
             ' Update(DataSet) writes the dataset table named "Table".
             myDataAdapter.Update(myds)
         Catch ex As Exception
-            Console.WriteLine("Error: " & Convert.ToString(ex))
+            MsgBox(ex.Message)
         Finally
             myConnection.Close()
         End Try
@@ -248,6 +248,24 @@ Module BD
 
     Public Function QueryView(ByVal query As String, Optional ByVal db As String = "") As DataTable
         Return queryDataTable(query, db)
+    End Function
+
+    ''' <summary>Like QueryView, with the values bound to @p0, @p1, ... instead of joined into the text.</summary>
+    Public Function QueryViewWith(ByVal query As String, ByVal ParamArray values() As Object) As DataTable
+        Dim tb As New DataTable
+        Connect()
+        Try
+            Dim cmd As New MySqlCommand(query, Cnx)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Call New MySqlDataAdapter(cmd).Fill(tb)
+            cmd.Dispose()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+        Close()
+        Return tb
     End Function
 
     Public Function QueryViewDataSet(ByVal query As String, Optional ByVal db As String = "") As DataSet

@@ -49,8 +49,11 @@ Module BD_ACCESS
         Else
             Connect(db)
         End If
-        dts = ExecuteQueryDataSet(Cadena)
-        Close()
+        Try
+            dts = ExecuteQueryDataSet(Cadena)
+        Finally
+            Close()
+        End Try
         Return dts
     End Function
     Public Function queryDataTable(ByVal Cadena As String, ByVal db As String) As DataTable
@@ -80,7 +83,7 @@ Module BD_ACCESS
         End Try
     End Function
     ''' <summary>
-    ''' This has no Try, so errors reach the caller and the Close in queryDataSet is skipped.
+    ''' This has no Try, so errors reach the caller; queryDataSet still closes the connection.
     ''' </summary>
     Private Function ExecuteQueryDataSet(ByVal strRealizarConsult As String) As DataSet
 
@@ -105,7 +108,7 @@ Module BD_ACCESS
         Dim da As New OleDbDataAdapter(cmd)
         da.Fill(dts)
         cmd.Dispose()
-
+        Close()
     End Sub
 
     ''' <summary>

@@ -13,6 +13,7 @@ Public Class ComboDORVANEX
         Catch err As Exception
             MsgBox("Error OnKeyPress")
         End Try
+        MyBase.OnKeyPress(e)
     End Sub
     <System.ComponentModel.Description("Indicate the name of the look up field"), System.ComponentModel.Category("DORVANEX")> Public Property LookUp() As String
         Get

@@ -49,7 +49,8 @@ End Class
 Class ComboBoxIconItem
 
     Private _text As String = ""
-    Private _imageIndex As Integer
+    ' -1 draws no image, for an item made from its text alone.
+    Private _imageIndex As Integer = -1
 
     Public Sub New()
     End Sub

@@ -17,7 +17,6 @@ Partial Public Class form1
         ' FIELD ranks regions in the listed order, and a region not in the list gets 0 and sorts
         ' first. Rows must stay grouped by region, because a new sheet starts whenever the region
         ' changes and a region that came back later would get a second sheet with the same name.
-        dt = BD.queryDataTable("Select OUTL.* , AREA_ID From OUTL inner join AREAS on (OUTL.OUTL_ID=AREAS.OUTL_ID) Where AREAS.OUTL_ID = 10938 Or AREAS.OUTL_ID = 10920 Or AREAS.OUTL_ID = 10919 Or AREAS.OUTL_ID = 10917 Or AREAS.OUTL_ID = 10910 Or AREAS.OUTL_ID = 10906 Order by FIELD(REGION,'XIV','X','IX','VIII','VII','VI' ,'V','IV') asc, OUTL.OUTL_ID")
         Dim sheet As Integer
         Dim xlApp As Microsoft.Office.Interop.Excel.Application
 
@@ -127,10 +126,10 @@ Partial Public Class form1
                 rows = rows + 1
 
                 xlWS.Range("A1").EntireColumn.AutoFit()
-                xlWS.Range("A2").EntireColumn.AutoFit()
-                xlWS.Range("A3").EntireColumn.AutoFit()
-                xlWS.Range("A4").EntireColumn.AutoFit()
-                xlWS.Range("A5").EntireColumn.AutoFit()
+                xlWS.Range("B1").EntireColumn.AutoFit()
+                xlWS.Range("C1").EntireColumn.AutoFit()
+                xlWS.Range("D1").EntireColumn.AutoFit()
+                xlWS.Range("E1").EntireColumn.AutoFit()
 
 
             Next

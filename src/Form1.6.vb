@@ -312,7 +312,7 @@ Partial Public Class form1
                 If NZ(row("DIESEL_TRAFFIC"), -1) <> -1 Then
                     Flujos(m) = Flujos(m) & row("DIESEL_TRAFFIC") & "/"
                 End If
-                If Flujos(m).ToString().Length > 0 Then Flujos(m) = Flujos(m).ToString().Substring(0, Flujos(m).ToString().Length - 1)
+                If Len(Flujos(m)) > 0 Then Flujos(m) = Flujos(m).ToString().Substring(0, Flujos(m).ToString().Length - 1)
 
 
                 If ApplicationEmpresaUser = "DORVANEX" Then
@@ -320,7 +320,7 @@ Partial Public Class form1
 
                 End If
 
-                Flujos(m) = "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;" & row("ID")
+                Flujos(m) = Flujos(m) & "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;" & row("ID")
             Next m
 
 

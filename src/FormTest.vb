@@ -234,9 +234,9 @@ Public Class FormTest
 
                         If SNNarray(i).knearest(j).IsLinked = 0 Then
                             SNNarray(i).knearest(j).NumOfSharedNeigh = 0
-                            ' This jumps to the next point i. The remaining neighbours of i are
-                            ' left untouched in this pass.
-                            GoTo NextPoint 'Avoid DivByZero 
+                            ' A neighbour that is not mutual shares nothing; the next neighbour of
+                            ' i is taken.
+                            GoTo NextIteration 'Avoid DivByZero 
                         End If
 
                         For ii As Integer = Base To UBound(SNNarray(i).knearest)
@@ -360,7 +360,7 @@ NextPoint:
             If SNNarray(i).Point = SNNarray(j).knearest(jj).Point Then
                 For ii As Integer = Base To UBound(SNNarray(i).knearest)
                     If SNNarray(j).Point = SNNarray(i).knearest(ii).Point Then
-                        Similarity = SNNarray(i).knearest(ii).Point
+                        Similarity = SNNarray(i).knearest(ii).NumOfSharedNeigh
                         GoTo Out
                     End If
                 Next

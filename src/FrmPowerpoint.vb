@@ -16,23 +16,29 @@ Public Class FrmPowerpoint
         Dim ppSlide As PowerPoint.Slide
         ' Reads Tabla_Demo.Rows(0) to Rows(2), so fewer than three rows makes Rows(i) throw.
         For i As Integer = 0 To 2
-            ppSlide = ppDemoPresentation.Slides.Add(i, PowerPoint.PpSlideLayout.ppLayoutBlank)
+            ' Slide indexes count from 1, and the title-only layout has the title set below.
+            ppSlide = ppDemoPresentation.Slides.Add(i + 1, PowerPoint.PpSlideLayout.ppLayoutTitleOnly)
             Dim myText As String = Tabla_Demo.Rows(i)("OUTL_ID") & " - " & Tabla_Demo.Rows(i)("ADDRESS_PRIMARY") & " - " & Tabla_Demo.Rows(i)("SUBURB") & " - " & Tabla_Demo.Rows(i)("Region")
             ppSlide.Shapes.Title.TextFrame.TextRange.Text = "ID Name Address Comuna and region"
+            ' The outlet's line goes onto the slide through the clipboard.
+            Clipboard.SetText(myText)
             ppSlide.Shapes.Paste()
-            Tabla_Demo = BD.queryDataTable("Select EDS en la table de Areas excepto por mi mismo")
-            Dim tableShape = ppSlide.Shapes.AddTable(5, 2, 50, 100, 300)
+            ' The other outlets of this outlet's trade area, in a table of their own, so the outlet
+            ' list stays for the next slides.
+            Dim Tabla_Area As DataTable = BD.QueryViewWith("Select OUTL.OUTL_ID as ID, OUTL.P1_BR_NAME as Marca From OUTL inner join AREAS_OUTL on (OUTL.OUTL_ID=AREAS_OUTL.OUTL_ID) inner join AREAS on (AREAS.AREA_ID=AREAS_OUTL.AREA_ID) Where AREAS.OUTL_ID=@p0 And OUTL.OUTL_ID<>@p0", Tabla_Demo.Rows(i)("OUTL_ID"))
+            ' A header row, then a row for each outlet.
+            Dim tableShape = ppSlide.Shapes.AddTable(Tabla_Area.Rows.Count + 1, Tabla_Area.Columns.Count, 50, 100, 300)
             Dim tbl As PowerPoint.Table
             tbl = tableShape.Table
             Dim shp As Object = tableShape.Table
-            shp.Cell(1, 1).Shape.TextFrame.TextRange.Text = Tabla_Demo.Columns(0).ColumnName
-            shp.Cell(1, 2).Shape.TextFrame.TextRange.Text = Tabla_Demo.Columns(1).ColumnName
+            shp.Cell(1, 1).Shape.TextFrame.TextRange.Text = Tabla_Area.Columns(0).ColumnName
+            shp.Cell(1, 2).Shape.TextFrame.TextRange.Text = Tabla_Area.Columns(1).ColumnName
             shp.ApplyStyle("{B301B821-A1FF-4177-AEE7-76D212191A09}", False)
             ' Row 1 holds the column names, so data starts at row 2, and PowerPoint cells count
             ' from 1; for example, j=0, k=0 fills Cell(2,1).
-            For j As Integer = 0 To Tabla_Demo.Rows.Count - 1
-                For k As Integer = 0 To Tabla_Demo.Columns.Count - 1
-                    shp.Cell(2 + j, 1 + k).Shape.TextFrame.TextRange.Text = Tabla_Demo.Rows(j)(k)
+            For j As Integer = 0 To Tabla_Area.Rows.Count - 1
+                For k As Integer = 0 To Tabla_Area.Columns.Count - 1
+                    shp.Cell(2 + j, 1 + k).Shape.TextFrame.TextRange.Text = Tabla_Area.Rows(j)(k).ToString
                 Next
             Next
 

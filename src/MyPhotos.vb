@@ -80,8 +80,11 @@ Public Class MyPhotos
                 Me.DoubleBuffered = True
                 Return True
             Else
-                ' Image.FromFile keeps the file locked while the image is in use.
+                ' Image.FromFile keeps the file locked while the image is in use, so the image
+                ' it replaces is released.
+                Dim old As Image = pb.Image
                 pb.Image = Image.FromFile(ImageURL)
+                If old IsNot Nothing Then old.Dispose()
                 Return True
             End If
         Catch ex As Exception
@@ -206,7 +209,7 @@ Public Class MyPhotos
             ' whatever the extension.
             Dim imageFile As String = System.IO.Path.GetTempFileName()
             PictureBox1.Image.Save(imageFile, Imaging.ImageFormat.Png)
-            Dim pro As Process = Process.Start("mspaint.exe", imageFile)
+            Dim pro As Process = Process.Start("mspaint.exe", """" & imageFile & """")
         End If
     End Sub
 

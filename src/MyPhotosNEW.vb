@@ -49,6 +49,8 @@ Public Class MyPhotosNEW
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+        PictureBox1.Image = Nothing
         pictureShow = "A"
         LoadWebImageToPictureBox(PictureBox1, Photos_Dir & nSubjectOUTL & "A.JPG")
     End Sub
@@ -82,6 +84,8 @@ Public Class MyPhotosNEW
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+        PictureBox1.Image = Nothing
         pictureShow = "F"
         LoadWebImageToPictureBox(PictureBox1, Photos_Dir & nSubjectOUTL & "F.JPG")
     End Sub
@@ -160,6 +164,8 @@ Public Class MyPhotosNEW
                     pictureShow = "A"
                     LoadWebImageToPictureBox(PictureBox1, Photos_Dir & nSubjectOUTL & "A.JPG")
                 Catch ex As Exception
+                    ' A move that failed after A.JPG was parked puts it back.
+                    If Not IO.File.Exists(Photos_Dir & nSubjectOUTL & "A.JPG") AndAlso IO.File.Exists(Photos_Dir & nSubjectOUTL & "Z.JPG") Then IO.File.Move(Photos_Dir & nSubjectOUTL & "Z.JPG", Photos_Dir & nSubjectOUTL & "A.JPG")
                     MsgBox(ex.Message)
                 End Try
 

@@ -51,14 +51,16 @@ Module Utilities
 
             Catch e As WebException
 
-                Dim resp As HttpWebResponse = CType(e.Response(), HttpWebResponse)
+                ' A timeout or a failed name lookup brings no response; one that came is closed.
+                Using resp As HttpWebResponse = CType(e.Response(), HttpWebResponse)
 
-                If resp.StatusCode = HttpStatusCode.NotFound Then
+                    If resp IsNot Nothing AndAlso resp.StatusCode = HttpStatusCode.NotFound Then
 
 
-                Else
+                    Else
 
-                End If
+                    End If
+                End Using
 
                 ' Any web error, a missing file included, counts as not found.
                 Return False
@@ -170,9 +172,10 @@ Module Utilities
         dtTemp.Columns.Add(dtColumn)
         If FirstEmpty Then
             Dim dr = dtTemp.NewRow
-            dr(0) = 0
+            ' Both columns hold dates, so the empty first item has no value in either.
+            dr(0) = DBNull.Value
             If Text = "" Then
-                dr(1) = ""
+                dr(1) = DBNull.Value
             Else
                 dr(1) = Text
             End If

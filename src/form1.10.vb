@@ -143,69 +143,72 @@ Partial Public Class form1
             Dim conn As New MySqlConnection
             conn.ConnectionString = BD.getConnecionString()
             conn.Open()
-            Dim ds As New DataSet
-            ' "limit 0" loads only the column layout, which the command builder needs to
-            ' generate the INSERT used by Update.
-            Dim daCust As New MySqlDataAdapter("Select * from PRICE_TEMP limit 0", conn)
-            Dim custCB As New MySqlCommandBuilder(daCust)
-            daCust.Fill(ds)
-            Dim item As DataRow = Nothing
-            For i = 0 To tbExcel.Rows.Count - 1
-                item = tbExcel.Rows(i)
-                ' Rows with an empty first cell are skipped. The expected sheet columns are
-                ' outlet id, date, product code, price, then optional cost and area.
-                If Not IsDBNull(item.Item(0)) Then
-                    Dim newRow As DataRow = ds.Tables(0).NewRow()
-                    newRow.Item(0) = item.Item(0)
-                    newRow.Item(1) = item.Item(1)
-                    ' Product codes map G93=1, G95=2, G97=3, PD=4. Any other code leaves
-                    ' PRODUCT_ID unset on the new row.
-                    If item.Item(2) = "G93" Then
-                        newRow.Item(2) = 1
-                    ElseIf item.Item(2) = "G95" Then
-                        newRow.Item(2) = 2
-                    ElseIf item.Item(2) = "G97" Then
-                        newRow.Item(2) = 3
-                    ElseIf item.Item(2) = "PD" Then
-                        newRow.Item(2) = 4
+            ' The connection is closed even when the fill or the update fails.
+            Try
+                Dim ds As New DataSet
+                ' "limit 0" loads only the column layout, which the command builder needs to
+                ' generate the INSERT used by Update.
+                Dim daCust As New MySqlDataAdapter("Select * from PRICE_TEMP limit 0", conn)
+                Dim custCB As New MySqlCommandBuilder(daCust)
+                daCust.Fill(ds)
+                Dim item As DataRow = Nothing
+                For i = 0 To tbExcel.Rows.Count - 1
+                    item = tbExcel.Rows(i)
+                    ' Rows with an empty first cell are skipped. The expected sheet columns are
+                    ' outlet id, date, product code, price, then optional cost and area.
+                    If Not IsDBNull(item.Item(0)) Then
+                        Dim newRow As DataRow = ds.Tables(0).NewRow()
+                        newRow.Item(0) = item.Item(0)
+                        newRow.Item(1) = item.Item(1)
+                        ' Product codes map G93=1, G95=2, G97=3, PD=4. Any other code leaves
+                        ' PRODUCT_ID unset on the new row.
+                        If item.Item(2) = "G93" Then
+                            newRow.Item(2) = 1
+                        ElseIf item.Item(2) = "G95" Then
+                            newRow.Item(2) = 2
+                        ElseIf item.Item(2) = "G97" Then
+                            newRow.Item(2) = 3
+                        ElseIf item.Item(2) = "PD" Then
+                            newRow.Item(2) = 4
+                        End If
+                        newRow.Item(3) = item.Item(3)
+                        If item.ItemArray.Count >= 5 Then
+                            newRow.Item(4) = item.Item(4)
+                        End If
+                        If item.ItemArray.Count >= 6 Then
+                            newRow.Item(5) = item.Item(5).ToString
+                        End If
+                        ds.Tables(0).Rows.Add(newRow)
                     End If
-                    newRow.Item(3) = item.Item(3)
-                    If item.ItemArray.Count >= 5 Then
-                        newRow.Item(4) = item.Item(4)
-                    End If
-                    If item.ItemArray.Count >= 6 Then
-                        newRow.Item(5) = item.Item(5).ToString
-                    End If
-                    ds.Tables(0).Rows.Add(newRow)
-                End If
-            Next
+                Next
 
-            ' Every added row becomes an INSERT into PRICE_TEMP. Two sheet rows with the same
-            ' outlet, date and product break the (OUTL_ID, DATE1, PRODUCT_ID) primary key.
-            daCust.Update(ds)
-            ds = Nothing
-            daCust.Dispose()
-            custCB.Dispose()
-            daCust = Nothing
-            custCB = Nothing
-
-            conn.Close()
-            conn.Dispose()
+                ' Every added row becomes an INSERT into PRICE_TEMP. Two sheet rows with the same
+                ' outlet, date and product break the (OUTL_ID, DATE1, PRODUCT_ID) primary key.
+                daCust.Update(ds)
+                ds = Nothing
+                daCust.Dispose()
+                custCB.Dispose()
+                daCust = Nothing
+                custCB = Nothing
+            Finally
+                conn.Close()
+                conn.Dispose()
+            End Try
 
             ' REPLACE overwrites PRICE rows with the same key, so re-importing a sheet updates
             ' prices instead of duplicating them. "select *" depends on PRICE_TEMP and PRICE
             ' having the same column order.
             BD.QueryUpdate("replace into PRICE select * from PRICE_TEMP;", "")
 
-            ' Only the G93 update moves OUTL.PRICE_DATE, and it runs first. The G95, G97 and
-            ' PD updates then compare against that new date. So if an outlet's newest G93 row
-            ' is later than its newest G95 row in the sheet, the G95 price is not written.
-            BD.QueryUpdate("update OUTL, (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, t.Date1 as date1, t.PRICE as price from PRICE_TEMP as t inner join (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, max(t.Date1) as date1 from PRICE_TEMP as t where t.PRODUCT_ID=1 group by t.OUTL_ID,t.PRODUCT_ID) as t1 on t.OUTL_ID =t1.OUTL_ID and t.PRODUCT_ID=t1.PRODUCT_ID and t.Date1=t1.Date1) as temp set OUTL.PRICE_G93= temp.price,OUTL.PRICE_DATE= temp.date1 where OUTL.OUTL_ID = temp.OUTL_ID and (OUTL.PRICE_DATE <= temp.DATE1 or OUTL.PRICE_DATE is null);", "")
             BD.QueryUpdate("update OUTL, (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, t.Date1 as date1, t.PRICE as price from PRICE_TEMP as t inner join (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, max(t.Date1) as date1 from PRICE_TEMP as t where t.PRODUCT_ID=2 group by t.OUTL_ID,t.PRODUCT_ID) as t1 on t.OUTL_ID =t1.OUTL_ID and t.PRODUCT_ID=t1.PRODUCT_ID and t.Date1=t1.Date1) as temp set OUTL.PRICE_G95= temp.price where OUTL.OUTL_ID = temp.OUTL_ID and (OUTL.PRICE_DATE <= temp.DATE1 or OUTL.PRICE_DATE is null); ", "")
 
             BD.QueryUpdate("update OUTL,(select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, t.Date1 as date1, t.PRICE as price from PRICE_TEMP as t inner join (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, max(t.Date1) as date1 from PRICE_TEMP as t where t.PRODUCT_ID=3 group by t.OUTL_ID,t.PRODUCT_ID) as t1 on t.OUTL_ID =t1.OUTL_ID and t.PRODUCT_ID=t1.PRODUCT_ID and t.Date1=t1.Date1) as temp set OUTL.PRICE_G97= temp.price where OUTL.OUTL_ID = temp.OUTL_ID and (OUTL.PRICE_DATE <= temp.DATE1 or OUTL.PRICE_DATE is null); ", "")
 
             BD.QueryUpdate("update OUTL, (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, t.Date1 as date1, t.PRICE as price from PRICE_TEMP as t inner join (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, max(t.Date1) as date1 from PRICE_TEMP as t where t.PRODUCT_ID=4 group by t.OUTL_ID,t.PRODUCT_ID) as t1 on t.OUTL_ID =t1.OUTL_ID and t.PRODUCT_ID=t1.PRODUCT_ID and t.Date1=t1.Date1) as temp set OUTL.PRICE_PD= temp.price where OUTL.OUTL_ID = temp.OUTL_ID and (OUTL.PRICE_DATE <= temp.DATE1 or OUTL.PRICE_DATE is null); ", "")
+            ' Only the G93 update moves OUTL.PRICE_DATE, so it runs last: the G95, G97 and PD
+            ' updates compare against the date from before this import, and a G93 row newer than
+            ' their rows does not keep them from being stored.
+            BD.QueryUpdate("update OUTL, (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, t.Date1 as date1, t.PRICE as price from PRICE_TEMP as t inner join (select t.OUTL_ID as OUTL_ID,t.PRODUCT_ID as PRODUCT_ID, max(t.Date1) as date1 from PRICE_TEMP as t where t.PRODUCT_ID=1 group by t.OUTL_ID,t.PRODUCT_ID) as t1 on t.OUTL_ID =t1.OUTL_ID and t.PRODUCT_ID=t1.PRODUCT_ID and t.Date1=t1.Date1) as temp set OUTL.PRICE_G93= temp.price,OUTL.PRICE_DATE= temp.date1 where OUTL.OUTL_ID = temp.OUTL_ID and (OUTL.PRICE_DATE <= temp.DATE1 or OUTL.PRICE_DATE is null);", "")
 
             ' Dropped so the next import starts from the CREATE above.
             BD.QueryUpdate("drop table PRICE_TEMP", "")

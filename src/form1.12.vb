@@ -334,9 +334,10 @@ Partial Public Class form1
                     arreHojas(numHojasExcel) = numHojasExcel
                     numHojasExcel = numHojasExcel + 1
                 Next
-                ' Only the sheet count is needed from this workbook. Each sheet is read later by
-                ' AssemblyXLSfile from the file path.
+                ' Only the sheet count is needed from this workbook, so Excel is closed at once. Each
+                ' sheet is read later by AssemblyXLSfile from the file path.
                 libro.Close()
+                mExcel.Quit()
                 Dim cantCampos As Integer = 0
                 For i21 As Integer = 0 To NumHojas - 1
                     'Recorro las hojas del archivo exce
@@ -358,7 +359,7 @@ Partial Public Class form1
                         ' A filled label cell names the Tabla1 column to set, and the cell beside
                         ' it gives the value. For example, "Phone:" becomes [Phone].
                         If Not tbExcel.Rows(9).Item(0).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(9).Item(0).ToString()) & "='" & tbExcel.Rows(9).Item(1).ToString().Replace("'", "''") & "' ,"
-                        If Not tbExcel.Rows(11).Item(2).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(11).Item(2).ToString()) & "='" & tbExcel.Rows(9).Item(3).ToString().Replace("'", "''") & "' ,"
+                        If Not tbExcel.Rows(11).Item(2).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(11).Item(2).ToString()) & "='" & tbExcel.Rows(11).Item(3).ToString().Replace("'", "''") & "' ,"
                         If Not tbExcel.Rows(11).Item(0).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(11).Item(0).ToString()) & "='" & tbExcel.Rows(11).Item(1).ToString().Replace("'", "''") & "' ,"
                         If Not tbExcel.Rows(13).Item(0).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(13).Item(0).ToString()) & "='" & tbExcel.Rows(13).Item(1).ToString().Replace("'", "''") & "' ,"
                         If Not tbExcel.Rows(15).Item(0).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(15).Item(0).ToString()) & "='" & tbExcel.Rows(15).Item(1).ToString().Replace("'", "''") & "' ,"

@@ -172,6 +172,11 @@ Partial Public Class form1
         tbCalcRoute = BD_ACCESS.QueryView("SELECT tab1.*, EDS.OUTL_ID AS ToID, EDS.LATY_NUM, EDS.LONX_NUM FROM " & _
 " (SELECT OUTL.OUTL_ID AS fromID, OUTL.LATY_NUM as lat1, OUTL.LONX_NUM as lon1, CR.TO_OUTL_ID FROM OUTL INNER JOIN CR ON OUTL.OUTL_ID=CR.FR_OUTL_ID where GM is null)  " & _
 " AS tab1 INNER JOIN OUTL AS EDS ON EDS.OUTL_ID=tab1.TO_OUTL_ID ", "")
+        ' Every route may already have its distance.
+        If tbCalcRoute.Rows.Count = 0 Then
+            MsgBox("finished")
+            Exit Sub
+        End If
         webBrowser1.Document.InvokeScript("obtenerRutaDistance", New Object() {tbCalcRoute.Rows(i_address)("lat1"), tbCalcRoute.Rows(i_address)("lon1"), tbCalcRoute.Rows(i_address)("LATY_NUM"), tbCalcRoute.Rows(i_address)("LONX_NUM"), tbCalcRoute.Rows(i_address)("fromID"), tbCalcRoute.Rows(i_address)("ToID"), Nothing, Nothing})
         i_address += 1
     End Sub
@@ -363,6 +368,7 @@ Partial Public Class form1
             s = s + 1
         Next
         If s = 1 Then
+            ListBox1.Visible = True
             ListBox1.Height = 20
         ElseIf s > 1 Then
             ListBox1.Visible = True
@@ -371,6 +377,8 @@ Partial Public Class form1
         End If
     End Sub
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
+        ' Clearing the list for new typing also raises this, with no item selected.
+        If ListBox1.SelectedItem Is Nothing Then Exit Sub
         ComboIconOUTL.Text = ListBox1.SelectedItem.ToString
         ListBox1.Visible = False
     End Sub

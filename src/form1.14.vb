@@ -149,7 +149,7 @@ Partial Public Class form1
                             ' Table row 1 is the header and PowerPoint indices start at 1, so data
                             ' row j goes in table row j + 2.
                             With .Cell(1 + 1 + j, 1 + i).Shape.TextFrame.TextRange
-                                .Text = Dt_Innt.Rows(j).Item(i)
+                                .Text = NZ(Dt_Innt.Rows(j).Item(i), "")
 
                                 .ParagraphFormat.Alignment =
                                 Microsoft.Office.Interop.PowerPoint.PpParagraphAlignment.ppAlignCenter

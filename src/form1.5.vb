@@ -219,8 +219,8 @@ Partial Public Class form1
             query_vol &= "0 as `" & P4_Vol_Label & "`,"
             query_vol &= "0 as `" & P5_Vol_Label & "`,"
             query_vol &= "0 as `" & P6_Vol_Label & "`"
-            ' This returns one row of zeros per OUTL row, and only the first row is read below.
-            query_vol &= " FROM OUTL"
+            ' This returns one row of zeros, whatever OUTL holds, and that row is read below.
+            query_vol &= " FROM DUAL"
         Else
 
             ' The test is inverted compared with the other branches: the first block is the one

@@ -205,7 +205,7 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
     End Sub
     Private Sub ComboIcon1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboIconOUTL.SelectedIndexChanged
         ' Every exception in this handler is swallowed, including a store query that returns no
-        ' rows.
+        ' rows, and it ends the loading.
         Try
             ListBox1.Visible = False
             If notCenterOUTL Then
@@ -215,8 +215,7 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
             Dim markers(2) As Object
 
             ' While loading, only the first change builds the markers, and any later change exits
-            ' until the flag clears. If createMarkers throws, Is_It_Loading stays True, and the
-            ' empty Catch hides the failure.
+            ' until the flag clears. If createMarkers throws, the Catch clears the flag.
             If Is_It_Loading Then
                 entro += 1
                 If entro > 1 Then
@@ -260,7 +259,7 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
             End If
 
         Catch ex As Exception
-
+            Is_It_Loading = False
         End Try
     End Sub
 
@@ -356,6 +355,8 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
                 frmOpenForm.topMost = True
                 frmOpenForm.Show()
             Else
+                ' No form opened, so the timer has none to drop from the front.
+                Tim.Enabled = False
                 MsgBox("No form for study:" & Market_Name)
             End If
 

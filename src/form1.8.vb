@@ -76,7 +76,7 @@ Partial Public Class form1
                 Flujos(i) = Flujos(i) & fila("DIESEL_TRAFFIC") & "/"
             End If
 
-            If Flujos(i).ToString.Length > 0 Then
+            If Len(Flujos(i)) > 0 Then
                 Flujos(i) = Flujos(i).ToString.Substring(0, Flujos(i).ToString.Length - 1)
             End If
 
@@ -216,7 +216,7 @@ Partial Public Class form1
         Dim i As Integer
         Dim sql As String, n As Integer, sql_search As String, lower_search As String
         Dim result As DataTable
-        Dim maxvalue, minvalue, thr1 As Single, Thr0, thr2, thr3, thr4 As Integer
+        Dim maxvalue, minvalue, thr1, Thr0, thr2, thr3, thr4 As Single
         Dim sql_Column As String
 
         Try

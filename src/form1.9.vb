@@ -112,9 +112,8 @@ Partial Public Class form1
 
     Private Sub ClearTAToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearTAToolStripMenuItem.Click
         Utilities.AREAS_ID = 0
-        ' Unchecking the box raises its CheckedChanged, which sets tsmIsochrone to True and pushes
-        ' the perimeter again. The next line must come after it so the menu item ends up
-        ' unchecked.
+        ' Unchecking the box raises its CheckedChanged, which unchecks tsmIsochrone too and pushes
+        ' the perimeter again.
         chbIsocrome.Checked = False
         tsmIsochrone.Checked = False
         clearTA_Iscrome()
@@ -203,7 +202,7 @@ Partial Public Class form1
             tabZONES_COORDINATES = BD.QueryView("select Lat, Lon, ZONE_ID from ZONES_COORDINATES where ZONE_ID>0", "")
         End If
 
-        TZ = BD.QueryView("select ID, Income,population,area , population/area as CrowdDensity, Lat_Ini, Lon_Ini from ZONES", "")
+        TZ = BD.QueryView("select ID, ID2, Income,population,area , population/area as CrowdDensity, Lat_Ini, Lon_Ini from ZONES", "")
         ' Theme must be one of the column names returned above before it is joined into the SQL
         ' below.
         If Not TZ.Columns.Contains(theme) Then Throw New ArgumentException("theme")
@@ -219,7 +218,8 @@ Partial Public Class form1
         For zon = 0 To TZ.Rows.Count - 1
             ' The same view is reused for every zone, and its RowFilter is replaced each time.
             TZC = tabZONES_COORDINATES.DefaultView.Table.DefaultView
-            TZC.RowFilter = "[ZONE_ID] = " & TZ.Rows(zon)("ID")
+            ' The boundary file stores each zone's vertices under the zone's ID2.
+            TZC.RowFilter = "[ZONE_ID] = " & TZ.Rows(zon)("ID2")
             If TZC.Count > 0 Then
                 Dim Zon_Total As Integer
                 ' A zone is sent as INI_ZONES, then one ZONES call per vertex with its index, then
@@ -328,9 +328,9 @@ Partial Public Class form1
             cbPlotPoly.Checked = False
         End If
         If chbIsocrome.Checked Then
-            tsmIsochrone.Checked = False
-        Else
             tsmIsochrone.Checked = True
+        Else
+            tsmIsochrone.Checked = False
         End If
         Dim param(6) As Object
 

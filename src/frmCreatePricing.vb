@@ -17,8 +17,11 @@ Public Class frmCreatePricing
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim pPricingAreas As New clsPriceAreas
 
-        ' CInt throws on blank, non-numeric or out-of-range text, and rounds fractions to even, so
-        ' "2.5" becomes 2.
+        ' CInt rounds fractions to even, so "2.5" becomes 2; blank or non-numeric text is refused.
+        If Not IsNumeric(TextBox1.Text) Or Not IsNumeric(TextBox2.Text) Then
+            MsgBox("Please enter a number in both boxes", MsgBoxStyle.OkOnly)
+            Exit Sub
+        End If
         If pPricingAreas.Run_PriceAreas(CInt(TextBox1.Text), CInt(TextBox2.Text)) Then
             MsgBox("finished creating the Price Areas", MsgBoxStyle.OkOnly)
         Else

@@ -67,7 +67,8 @@ Public Class frmEditTraffic
         End With
 
         If edit Then
-            Button1.Visible = True
+            ' Delete is offered only for a traffic point that exists.
+            Button2.Visible = True
             Dim rsFlujo As DataTable = BD.QueryView("select FLUJOS.*, o.OUTL_NAME as SiteName2, o2.OUTL_NAME as SiteName3 from FLUJOS left join OUTL as o on (FLUJOS.SiteID_2=o.OUTL_ID) left join OUTL as o2 on (FLUJOS.SiteID_3=o2.OUTL_ID)  where FLUJOS.ID=" & FlujoID, "")
             ' Save reads SelectedIndex, so this text must match a listed item's text for site 1 to
             ' count as selected.
@@ -89,7 +90,7 @@ Public Class frmEditTraffic
             txtGNV.Text = rsFlujo.Rows(0).Item("GNV_TRAFFIC")
             txtDSL.Text = rsFlujo.Rows(0).Item("DIESEL_TRAFFIC")
         Else
-            Button1.Visible = False
+            Button2.Visible = False
         End If
 
         Dim s

@@ -19,12 +19,14 @@ Public Class frmFTP
 
 
     Sub Process()
+        ' Process runs on the worker's thread, so the box is read on the window's own thread.
+        Dim fileText As String = Invoke(New Func(Of String)(Function() txtfile.Text))
         ' This only warns. The upload below still goes ahead.
-        If txtfile.Text.ToString.Contains("'") Or txtfile.Text.ToString.Contains("""") Or txtfile.Text.ToString.Contains("/") Then
+        If fileText.Contains("'") Or fileText.Contains("""") Or fileText.Contains("/") Then
             MsgBox("Please change the file name to one without this characters ' "" /")
         End If
         Try
-            If txtfile.Text.Length > 0 Then
+            If fileText.Length > 0 Then
                 'UPLOAD----------------------------------------------------------------------------
                 Dim ftp As New Utility.FTP.FTPclient(My.Settings.FTP_Host, "ftpuser", "YOUR_FTP_PASSWORD")
 
@@ -104,8 +106,8 @@ Public Class frmFTP
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' RunWorkerAsync throws if the worker is still busy from the previous click.
-        BackgroundWorker1.RunWorkerAsync()
+        ' A click while the previous upload still runs is ignored.
+        If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
     End Sub
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         ' The percentage is ignored. Any report just switches the bar to marquee.

@@ -37,7 +37,7 @@ Public Class frmPolygonosSave
                 OUTL_ID(i) = Dt.Rows(i)("OUTL_ID")
             Next
 
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
             .DropDownWidth = 62
             .DropDownHeight = 200
             End With

@@ -34,9 +34,10 @@ Public Class frmPricesAdjust
                     End If
 
                 Next
-                ' This marks the row as no longer new, so a later save does not insert it again.
-                DataGridView1.Rows(i).Cells(0).Value = 1
                 BD.QueryInsert("insert into PZ(CIA_ID, ZONE_ID, SO, Competitor_id, type_comp, ref_prod, vol_SO_EFFECT, active, KC,COMMENTS) select CIA_ID, ZONE_ID, '" & SqlText(DataGridView1.Rows(i).Cells("SO").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("Competitor_id").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("type_comp").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("ref_prod").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("vol_SO_EFFECT").Value) & "','" & If(CBool(DataGridView1.Rows(i).Cells("ACTIVE1").Value), 1, 0) & "','" & SqlText(DataGridView1.Rows(i).Cells("KC").Value) & "','" & SqlText(DataGridView1.Rows(i).Cells("COMMENTS").Value) & "' from PZ where CIA_ID=" & cia_id & " limit 1", "")
+                ' The row takes the ID of the record just inserted, so a later save updates that
+                ' record instead of inserting it again.
+                DataGridView1.Rows(i).Cells(0).Value = BD.QueryViewWith("select max(ID) from PZ where CIA_ID=@p0", cia_id).Rows(0)(0)
                 DataGridView1.Rows(i).Cells(0).Tag = ""
 
             End If
@@ -112,7 +113,8 @@ Public Class frmPricesAdjust
             MessageBoxButtons.YesNo, _
             MessageBoxIcon.Question, _
             MessageBoxDefaultButton.Button2)
-        If dr = DialogResult.Yes Then
+        ' With no row, or the blank new row, chosen there is no record to exclude.
+        If dr = DialogResult.Yes AndAlso DataGridView1.CurrentRow IsNot Nothing AndAlso Not DataGridView1.CurrentRow.IsNewRow Then
             ' The new zone is one past the highest zone across all records, not only this
             ' company's. A highest zone of 41 gives 42.
             Dim maxZone As Integer = BD.QueryView("select max(ZONE_ID) from PZ", "").Rows(0)(0) + 1

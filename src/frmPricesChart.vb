@@ -145,8 +145,8 @@ Public Class frmPricesChart
         Dim list6 As New PointPairList
 
         ' Branches on the index of the last brand row, so one to five brands are plotted, each as
-        ' its own single-point curve. No rows gives -1, and six or more rows match no case, so in
-        ' both situations no curve is added.
+        ' its own single-point curve; with six or more, the first five are. No rows gives -1, and
+        ' then no curve is added.
         Select Case theData_Set.Rows.Count - 1
             Case 0
                 With list
@@ -314,7 +314,7 @@ Public Class frmPricesChart
                     myCurve4.Line.IsVisible = False
                     MyZEDGLabels(myCurve4.Points(0), theData_Set.Rows(i)(0))
                 End With
-            Case 4
+            Case Is >= 4
                 With list
                     Dim i = 0
                     .Clear()

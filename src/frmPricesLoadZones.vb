@@ -111,14 +111,16 @@ Public Class frmPricesLoadZones
 
 
     ''' <summary>
-    ''' The form is already closed here, so Cancel cannot keep it open; any answer other than Yes
-    ''' discards the edit.
+    ''' This runs before the form closes: Cancel keeps it open in edit mode, and No discards the
+    ''' edit.
     ''' </summary>
-    Private Sub frmLoadZones_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmLoadZones_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If butEdit.Text = "Save" Then
             Dim resultYesNoCancel As DialogResult = MessageBox.Show("you are in edit mode, you want to save before exit?", "Close", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
             If resultYesNoCancel = DialogResult.Yes Then
                 Save()
+            ElseIf resultYesNoCancel = DialogResult.Cancel Then
+                e.Cancel = True
             Else
                 Utilities.webBrowser1.Document.InvokeScript("CancelEditPolygonePriceZones")
             End If
@@ -137,14 +139,21 @@ Public Class frmPricesLoadZones
     End Sub
 
     ''' <summary>
-    ''' SelectedValue has already changed when this runs, so Save relies on the id in Tag. Cancel is
-    ''' treated like No.
+    ''' SelectedValue has already changed when this runs, so Save relies on the id in Tag. Cancel
+    ''' goes back to the zone being edited and stays in edit mode.
     ''' </summary>
     Private Sub cboZones_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboZones.SelectedValueChanged
         If butEdit.Text = "Save" Then
             Dim resultYesNoCancel As DialogResult = MessageBox.Show("you are in edit mode, you want to save the changes in the zone", "Close", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
             If resultYesNoCancel = DialogResult.Yes Then
                 Save()
+            ElseIf resultYesNoCancel = DialogResult.Cancel Then
+                ' Edit mode is left off while the selection goes back, so that this is not asked
+                ' again.
+                butEdit.Text = "Edit"
+                cboZones.SelectedValue = txtEditName.Tag
+                butEdit.Text = "Save"
+                Exit Sub
             Else
                 Utilities.webBrowser1.Document.InvokeScript("CancelEditPolygonePriceZones")
                 Utilities.webBrowser1.Document.InvokeScript("PriceZonesClear")

@@ -963,13 +963,15 @@ Public Class frmPricesShowZones
     End Sub
 
     Private Sub tsbFirstNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbFirstNode.Click
+        ' The root, or no node, has no siblings to step through.
+        If Me.TreeView1.SelectedNode Is Nothing OrElse Me.TreeView1.SelectedNode.Parent Is Nothing Then Exit Sub
         Me.TreeView1.SelectedNode = Me.TreeView1.SelectedNode.Parent.FirstNode
         TreeView1.Focus()
         doAction_(True, Me.TreeView1.SelectedNode.Level, Me.TreeView1.SelectedNode.Tag, Me.TreeView1.SelectedNode.Text)
     End Sub
 
     Private Sub tsbPreviousNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbPreviousNode.Click
-        If Not Me.TreeView1.SelectedNode.PrevNode Is Nothing Then
+        If Me.TreeView1.SelectedNode IsNot Nothing AndAlso Not Me.TreeView1.SelectedNode.PrevNode Is Nothing Then
             Me.TreeView1.SelectedNode = Me.TreeView1.SelectedNode.PrevNode
             TreeView1.Focus()
             doAction_(True, Me.TreeView1.SelectedNode.Level, Me.TreeView1.SelectedNode.Tag, Me.TreeView1.SelectedNode.Text)
@@ -977,7 +979,7 @@ Public Class frmPricesShowZones
     End Sub
 
     Private Sub tsbNextNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbNextNode.Click
-        If Not Me.TreeView1.SelectedNode.NextNode Is Nothing Then
+        If Me.TreeView1.SelectedNode IsNot Nothing AndAlso Not Me.TreeView1.SelectedNode.NextNode Is Nothing Then
             Me.TreeView1.SelectedNode = Me.TreeView1.SelectedNode.NextNode
             TreeView1.Focus()
             doAction_(True, Me.TreeView1.SelectedNode.Level, Me.TreeView1.SelectedNode.Tag, Me.TreeView1.SelectedNode.Text)
@@ -985,6 +987,7 @@ Public Class frmPricesShowZones
     End Sub
 
     Private Sub tsbLastNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbLastNode.Click
+        If Me.TreeView1.SelectedNode Is Nothing OrElse Me.TreeView1.SelectedNode.Parent Is Nothing Then Exit Sub
         Me.TreeView1.SelectedNode = Me.TreeView1.SelectedNode.Parent.LastNode
         TreeView1.Focus()
 

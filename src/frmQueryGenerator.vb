@@ -138,12 +138,12 @@ Public Class frmQueryGenerator
                     Dim MySQL As String = Build_Query()
                     Dim S As DataSet = BD.queryDataSet(MySQL, "X")
                     Dim Name As String = InputBox("Please enter the name of the query", "Name:")
-                    If BD.QueryView("select count(*) from QUERIES where Name like '" & Name & "'", "").Rows(0)(0) > 0 Then
+                    If BD.QueryViewWith("select count(*) from QUERIES where Name = @p0", Name).Rows(0)(0) > 0 Then
                         'se la query già esiste
                         Dim replaceResult As DialogResult
                         replaceResult = MessageBox.Show("This name already exists, you want to replace it?", "Query Name Exist", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                         If replaceResult = Windows.Forms.DialogResult.Yes Then
-                            Dim ID As Integer = BD.QueryView("select ID from QUERIES where Name like '" & Name & "'", "").Rows(0)(0)
+                            Dim ID As Integer = BD.QueryViewWith("select ID from QUERIES where Name = @p0", Name).Rows(0)(0)
                             BD.QueryInsert("replace into QUERIES values(" & ID & ",""" & Name & """,""" & Select_str.Text.Replace("""", "'") & """,""" & From_str.Text.Replace("""", "'") & """,""" & Where_str.Text.Replace("""", "'") & """,""" & Orderby_str.Text.Replace("""", "'") & """,""" & Groupby_str.Text.Replace("""", "'") & """)", "")
                         End If
                     Else
@@ -160,12 +160,12 @@ Public Class frmQueryGenerator
                 Dim MySQL As String = Build_Query()
                 Dim S As DataSet = BD.queryDataSet(MySQL, "X")
                 Dim Name As String = InputBox("Please enter the name of the query", "Name:")
-                If BD.QueryView("select count(*) from QUERIES where Name like '" & Name & "'", "").Rows(0)(0) > 0 Then
+                If BD.QueryViewWith("select count(*) from QUERIES where Name = @p0", Name).Rows(0)(0) > 0 Then
                     'se la query già esiste
                     Dim result As DialogResult
                     result = MessageBox.Show("This name already exists, you want to replace it?", "Query Name Exist", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                     If result = Windows.Forms.DialogResult.Yes Then
-                        Dim ID As Integer = BD.QueryView("select ID from QUERIES where Name like '" & Name & "'", "").Rows(0)(0)
+                        Dim ID As Integer = BD.QueryViewWith("select ID from QUERIES where Name = @p0", Name).Rows(0)(0)
                         BD.QueryInsert("replace into QUERIES values(" & ID & ",""" & Name & """,""" & Select_str.Text.Replace("""", "'") & """,""" & From_str.Text.Replace("""", "'") & """,""" & Where_str.Text.Replace("""", "'") & """,""" & Orderby_str.Text.Replace("""", "'") & """,""" & Groupby_str.Text.Replace("""", "'") & """)", "")
                     End If
                 Else

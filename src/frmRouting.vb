@@ -17,11 +17,11 @@ Public Class frmRouting
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Try
-            If ComboBox1.SelectedValue = ComboBox2.SelectedValue Then
-                MsgBox("the two outlet can't be the same")
+            If ComboBox1.SelectedValue Is Nothing Or ComboBox2.SelectedValue Is Nothing Then
+                MsgBox("you need to select both comboboxes.")
             Else
-                If ComboBox1.SelectedValue Is Nothing Or ComboBox2.SelectedValue Is Nothing Then
-                    MsgBox("you need to select both comboboxes.")
+                If ComboBox1.SelectedValue = ComboBox2.SelectedValue Then
+                    MsgBox("the two outlet can't be the same")
                 Else
                     ' Filled as from lat, from lng, to lat, to lng, the order DisplayRouting
                     ' receives them.

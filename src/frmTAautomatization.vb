@@ -98,7 +98,8 @@ Public Class frmTAautomatization
 
         Dim obj2(5) As Object
         If db.Rows.Count > 0 Then
-
+            ' The store the area is drawn for, which Save goes back to.
+            ComboBox1.Tag = ComboBox1.SelectedIndex
             obj2(0) = 3
             obj2(1) = ComboBox1.SelectedValue
             obj2(2) = "My OUTL " & ComboBox1.SelectedValue
@@ -122,7 +123,9 @@ Public Class frmTAautomatization
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-
+        ' The centre and the outline belong to the store they were drawn for, even if another
+        ' store was picked since.
+        If ComboBox1.Tag IsNot Nothing Then ComboBox1.SelectedIndex = ComboBox1.Tag
         Save()
         MsgBox("Saved")
 

@@ -113,7 +113,7 @@ Public Class frmTreeRegion
                     ' the other, which is why the MARKET children are added before the brand loop
                     ' refilters.
                     dvf = dtResults.DefaultView.Table.DefaultView()
-                    dvf.RowFilter = "REGION= '" & NZ(varRowL("REGION"), "") & "'"
+                    dvf.RowFilter = "REGION= '" & Replace(NZ(varRowL("REGION"), ""), "'", "''") & "'"
 
                     If dvf.Count > 0 Then
                         For k = 0 To dvf.Count - 1
@@ -150,7 +150,7 @@ Public Class frmTreeRegion
                         ItjNode.SelectedImageKey = ImageName
                         ItjNode.Tag = varRowL3("P1_BR_NAME")
                         dv = dtResults.DefaultView.Table.DefaultView()
-                        dv.RowFilter = "REGION= '" & NZ(varRowL("REGION"), "") & "' AND P1_BR_NAME='" & varRowL3("P1_BR_NAME") & "'"
+                        dv.RowFilter = "REGION= '" & Replace(NZ(varRowL("REGION"), ""), "'", "''") & "' AND P1_BR_NAME='" & Replace(varRowL3("P1_BR_NAME") & "", "'", "''") & "'"
                         If dv.Count > 0 Then
                             For k = 0 To dv.Count - 1
                                 Dim infoNode As System.Windows.Forms.TreeNode
@@ -298,10 +298,10 @@ Public Class frmTreeRegion
                   " / (count(*)/(select count(*) from OUTL where " & where & " " & vol_die & ">0)*100)),2) as `D Effct Ratio` " &
                   " from OUTL as c where " & where.Replace("OUTL", "c") & " " & vol_die.Replace("OUTL", "c") & ">0 group by c.P1_BR_NAME ) as P2 on P1.Brand=P2.Brand inner join " &
                  " (select c.P1_BR_NAME as Brand1,c.P2_BR_NAME as Brand2, count(*) as `G+D # EDS`, round(avg(" & vol_ger.Replace("OUTL", "c") & "+" & vol_die.Replace("OUTL", "c") & "),0) as`G+D Vol Avg`,sum(" & vol_ger.Replace("OUTL", "c") & "+" & vol_die.Replace("OUTL", "c") & ") as `G+D Vol Tot`, " &
-                  " round(count(*)/(select count(*) from OUTL where " & where & " " & vol_ger & ">0 and " & vol_die & ">0)*100,2) as `G+D Outl Shr`, " &
+                  " round(count(*)/(select count(*) from OUTL where " & where & " (" & vol_ger & ">0 or " & vol_die & ">0))*100,2) as `G+D Outl Shr`, " &
                   " round(sum(" & vol_ger.Replace("OUTL", "c") & "+" & vol_die.Replace("OUTL", "c") & ")/(select sum(" & vol_ger & "+" & vol_die & ") from OUTL where " & where & " 1=1)*100 ,2) as `G+D mkt Shr`, " &
                   " round(((sum(" & vol_ger.Replace("OUTL", "c") & "+" & vol_die.Replace("OUTL", "c") & ")/(select sum(" & vol_ger & "+" & vol_die & ") from OUTL where " & where & " 1=1)*100) " &
-                  " / (count(*)/(select count(*) from OUTL where " & where & " " & vol_ger & ">0 and " & vol_die & ">0)*100)),2) as `G+D Effct Ratio` " &
+                  " / (count(*)/(select count(*) from OUTL where " & where & " (" & vol_ger & ">0 or " & vol_die & ">0))*100)),2) as `G+D Effct Ratio` " &
                   " from OUTL as c where " & where.Replace("OUTL", "c") & " (" & vol_ger.Replace("OUTL", "c") & ">0 " &
                   " or " & vol_die.Replace("OUTL", "c") & ">0) group by c.P1_BR_NAME ) as P3 on P1.Brand=P3.Brand1 and  P2.Brand=P3.Brand2 "
                     Dim dttemp As DataTable = BD.QueryView(sqlQuery, "")
@@ -392,10 +392,10 @@ Public Class frmTreeRegion
                   " / (count(*)/(select count(*) from OUTL where " & where & " " & vol_die & ">0)*100)),2) as `D Effct Ratio` " &
                   " from OUTL as c where " & where.Replace("OUTL", "c") & " " & vol_die.Replace("OUTL", "c") & ">0 group by c.P1_BR_NAME ) as P2 on P1.Brand=P2.Brand inner join " &
                  " (select c.P1_BR_NAME as Brand1,c.P2_BR_NAME as Brand2, count(*) as `G+D # EDS`, round(avg(" & vol_ger.Replace("OUTL", "c") & "+" & vol_die.Replace("OUTL", "c") & "),0) as`G+D Vol Avg`,sum(" & vol_ger.Replace("OUTL", "c") & "+" & vol_die.Replace("OUTL", "c") & ") as `G+D Vol Tot`, " &
-                  " round(count(*)/(select count(*) from OUTL where " & where & " " & vol_ger & ">0 and " & vol_die & ">0)*100,2) as `G+D Outl Shr`, " &
+                  " round(count(*)/(select count(*) from OUTL where " & where & " (" & vol_ger & ">0 or " & vol_die & ">0))*100,2) as `G+D Outl Shr`, " &
                   " round(sum(" & vol_ger.Replace("OUTL", "c") & "+" & vol_die.Replace("OUTL", "c") & ")/(select sum(" & vol_ger & "+" & vol_die & ") from OUTL where " & where & " 1=1)*100 ,2) as `G+D mkt Shr`, " &
                   " round(((sum(" & vol_ger.Replace("OUTL", "c") & "+" & vol_die.Replace("OUTL", "c") & ")/(select sum(" & vol_ger & "+" & vol_die & ") from OUTL where " & where & " 1=1)*100) " &
-                  " / (count(*)/(select count(*) from OUTL where " & where & " " & vol_ger & ">0 and " & vol_die & ">0)*100)),2) as `G+D Effct Ratio` " &
+                  " / (count(*)/(select count(*) from OUTL where " & where & " (" & vol_ger & ">0 or " & vol_die & ">0))*100)),2) as `G+D Effct Ratio` " &
                   " from OUTL as c where " & where.Replace("OUTL", "c") & " (" & vol_ger.Replace("OUTL", "c") & ">0 " &
                   " or " & vol_die.Replace("OUTL", "c") & ">0) group by c.P1_BR_NAME ) as P3 on P1.Brand=P3.Brand1 "
                         Dim dttemp As DataTable = BD.QueryView(sqlQuery, "")
@@ -499,6 +499,7 @@ Public Class frmTreeRegion
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Sub logo()
@@ -685,7 +686,7 @@ Public Class frmTreeRegion
 
     Private Sub DataGridView1_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
         Try
-            If Me.DataGridView1.DataSource <> Nothing Then
+            If Me.DataGridView1.DataSource IsNot Nothing Then
                 If e.ColumnIndex = DataGridView1.Columns("Brand").Index Then
                     e.FormattingApplied = True
                     'Retrieve the appropriate data source field values.

@@ -146,6 +146,24 @@ Public Class AnalysisJobsTests
     End Sub
 
     <Fact>
+    Public Sub Tree_region_takes_names_with_an_apostrophe_and_shares_gas_plus_diesel_among_outlets_with_either()
+        Dim db = "drare_h8_region2"
+        Dim fo = Open(db, fill:=Sub()
+                TestDb.AddOutlet(db, 1, "Uno", "SHELL", -33.4, -70.6, "O'Higgins", 100)
+                TestDb.AddOutlet(db, 2, "Dos", "L'ESSO", -33.5, -70.7, "O'Higgins", 300)
+                TestDb.AddOutlet(db, 3, "Tres", "SHELL", -33.6, -70.8, "R2", 200)
+                TestDb.Exec(db, "UPDATE OUTL SET P2_BR_NAME=P1_BR_NAME, P2_VOL=IF(OUTL_ID=2, 0, 50)")
+            End Sub)
+        Assert.Empty(Modals(Sub() Click(fo, "TreeToolStripMenuItem_Click")))
+        Dim f = OpenedTree(Of frmTreeRegion)()
+        Assert.Equal({"MARKET", "L'ESSO", "SHELL"}, Node(f, "REGIONS - BASE CASE", "O'Higgins").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Equal({"2/Dos"}, Node(f, "REGIONS - BASE CASE", "O'Higgins", "L'ESSO").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        ' SHELL's two outlets sell both; L'ESSO's sells gasoline only, so three outlets sell either.
+        ClickNode(f, Node(f, "REGIONS - BASE CASE"))
+        Assert.Equal("66.67|57.14|0.86", String.Join("|", Vals(Grid(f).Select("Brand = 'SHELL'")(0), 19).Split("|"c).Skip(16)))
+    End Sub
+
+    <Fact>
     Public Sub Tree_region_menu_centres_shows_photo_and_data_and_the_map_reloads_the_checked_outlets()
         Dim db = "drare_h8_regmenu"
         Dim fo = Open(db, market:="Sapporo", fill:=Sub() FillOutlets(db))
@@ -298,6 +316,11 @@ Public Class AnalysisJobsTests
         Assert.Equal("4|Two|OUTL_NAME", Vals(TestDb.Query(db, "SELECT * FROM QUERIES").Rows(0), 3))
         Assert.Equal("Do not leave this field empty", Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "")).Last())
         Assert.Equal(1, TestDb.Query(db, "SELECT * FROM QUERIES").Rows.Count)
+        ' A name is looked up as it is: "T_o" is not "Two", and an apostrophe is plain text.
+        For Each name In {"T_o", "It's"}
+            Assert.Equal({"Form|Name:"}, Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, name)))
+        Next
+        Assert.Equal({"Two", "T_o", "It's"}, TestDb.Query(db, "SELECT Name FROM QUERIES ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
     End Sub
 
     <Fact>
@@ -399,6 +422,9 @@ Public Class AnalysisJobsTests
         Dim clusters = Function(first As Integer) t.Rows.Cast(Of DataRow).Skip(first).Take(12).Where(Function(r) r("Type").ToString() <> "Noise").Select(Function(r) CInt(r("ClusterID"))).Distinct()
         Assert.Equal({1}, clusters(0))
         Assert.Equal({2}, clusters(12))
+        ' A neighbour that is not mutual leaves the point's other neighbours counted (point 8 is a
+        ' core), and a point's likeness to a core is the neighbours they share (point 10 is noise).
+        Assert.Equal("CBCCCCCCBNBN", String.Concat(t.Rows.Cast(Of DataRow).Take(12).Select(Function(r) r("Type").ToString()(0))))
         ' The border points go to the map in order, after the zones are cleared.
         Dim border = t.Select("Type = 'Border'").Select(Function(r, i) String.Format(CultureInfo.InvariantCulture, "PriceZonesChargePoints({0},{1},{2})", r("CoordY"), r("CoordX"), i))
         Assert.NotEmpty(border)
@@ -435,8 +461,9 @@ Public Class AnalysisJobsTests
     Public Sub Theme_Income_draws_each_zone_from_its_coordinates()
         Dim db = "drare_h8_theme"
         Dim fo = Open(db, fill:=Sub()
-                TestDb.Exec(db, "INSERT INTO ZONES (ID, Income, population, area) VALUES (1, 100, 10, 1), (2, 500, 20, 1)")
-                TestDb.Exec(db, "INSERT INTO ZONES_COORDINATES (ZONE_ID, Lat, Lon) VALUES (2, -34.1, -71.1), (1, -33.1, -70.1), (1, -33.2, -70.2)")
+                ' As the boundary file loads them: each zone's vertices under its ID2.
+                TestDb.Exec(db, "INSERT INTO ZONES (ID, ID2, Income, population, area) VALUES (1, 11, 100, 10, 1), (2, 12, 500, 20, 1)")
+                TestDb.Exec(db, "INSERT INTO ZONES_COORDINATES (ZONE_ID, Lat, Lon) VALUES (12, -34.1, -71.1), (11, -33.1, -70.1), (11, -33.2, -70.2)")
             End Sub)
         ' The vertex call ZONES is padded with Nothing, which Mono's InvokeScript refuses: the vertex
         ' it carries is the first row of the zone's view.

@@ -102,6 +102,27 @@ Public Class MainWindowJobsTests
     End Sub
 
     <Fact>
+    Public Sub Data_action_for_a_model_without_a_one_pager_says_so_and_leaves_no_timer_behind()
+        Dim fo = Open("nodata")
+        MainWindow.MapCalls(Sub() fo.cboActions.Text = "Data")
+        Utilities.MODEL = "OTHER"
+        Dim failed As Exception = Nothing
+        Dim h As Threading.ThreadExceptionEventHandler = Sub(s, e) failed = e.Exception
+        AddHandler Application.ThreadException, h
+        Try
+            Dim seen = Dialogs(AddressOf Shut)
+            fo.OUTL_Run_Action(602, "Dos")
+            TestDb.Pump(15)
+            Assert.Contains("No form for study", seen.Single())
+        Finally
+            RemoveHandler Application.ThreadException, h
+            Utilities.MODEL = "LAGAS"
+        End Try
+        Assert.Null(failed)
+        fo.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub Layer_boxes_switch_the_label_field_and_the_traffic_menu()
         Dim fo = Open("layers")
         ' The label field follows Labels before the page is told (ToggleOUTL).
@@ -117,7 +138,7 @@ Public Class MainWindowJobsTests
     <Fact>
     Public Sub Label_field_and_label_theme_push_the_values_and_five_classes_with_a_legend()
         Dim fo = Open("labels", more:="INSERT INTO OUTL (OUTL_ID, OUTL_NAME, LATY_NUM, LONX_NUM, REGION, P1_VOL) VALUES (604, 'Cuatro', -33.3, -70.6, 'R1', 40), (605, 'Cinco', -33.4, -70.6, 'R1', 50); " &
-            "INSERT INTO OUTL_LABEL (NAMEID, English, Thematic) VALUES ('OUTL.OUTL_ID', 'Id', 0), ('OUTL.OUTL_NAME', 'Name', 0), ('OUTL.P1_VOL', 'Volume', 1)")
+            "INSERT INTO OUTL_LABEL (NAMEID, English, Thematic) VALUES ('OUTL.OUTL_ID', 'Id', 0), ('OUTL.OUTL_NAME', 'Name', 0), ('OUTL.P1_VOL', 'Volume', 1), ('OUTL.P2_VOL', 'Share', 1); UPDATE OUTL SET P2_VOL = P1_VOL / 100")
         ' As Load fills the field after the licence check.
         fo.FillComboBox(fo.cboLabel, BD.QueryView("Select NameID, if(English = '',english,English) from OUTL_LABEL order by English", ""), True, "")
         fo.cboLabel.SelectedValue = "OUTL.OUTL_ID"
@@ -135,6 +156,11 @@ Public Class MainWindowJobsTests
         Assert.Equal("Theme Variable: Volume", legend.Text)
         Assert.Equal({"> 40", "> 30 And <= 40", "> 20 And <= 30", "> 10 And <= 20", "<= 10"}, {legend.lbl1.Text, legend.lbl2.Text, legend.lbl3.Text, legend.lbl4.Text, legend.lbl5.Text})
         Assert.StartsWith("Add_Markers_mgr(", calls.Last())
+        ' A column of fractions keeps its thresholds: 0.1 to 0.5 fall in the same five classes.
+        calls = MainWindow.MapCalls(Sub() fo.cboLabel.SelectedValue = "OUTL.P2_VOL")
+        Assert.Equal({"Uno|5", "Dos|4", "Cuatro|2", "Cinco|1"}, Pushed(calls).Select(Function(a) a(2) & "|" & a(4)))
+        legend = OpenForm(Of frmThematic)()
+        Assert.Equal({"> 0.4", "<= 0.1"}, {legend.lbl1.Text, legend.lbl5.Text})
         legend.Close()
         fo.Dispose()
     End Sub
@@ -393,14 +419,15 @@ Public Class MainWindowJobsTests
     Public Sub Chile_price_import_fills_PRICE_and_the_outlets_latest_prices_and_the_switch_shows_Boliches()
         Dim fo = Open("chile", "CHILE", "INSERT INTO BOLICHES (OUTL_ID, OUTL_NAME, LATY_NUM, LONX_NUM) VALUES (651, 'Bolicho', -33.6, -70.8)")
         Dim jan10 As New Date(2024, 1, 10), jan5 As New Date(2024, 1, 5)
-        fo.txtOpenOldXLSfile.Text = Xlsx({"OUTL", "DATE", "PRODUCT", "PRICE"}, {601, jan5, "G93", 790}, {601, jan10, "G93", 800}, {601, jan10, "G95", 850}, {602, jan5, "PD", 600})
+        fo.txtOpenOldXLSfile.Text = Xlsx({"OUTL", "DATE", "PRODUCT", "PRICE"}, {601, jan5, "G93", 790}, {601, jan10, "G93", 800}, {601, jan10, "G95", 850}, {602, jan5, "PD", 600}, {602, jan10, "G93", 700})
         ' The file dialog opens on the file named in the box beside the button; Open takes it.
         Dim seen = Dialogs(Sub(f) CType(AllControls(f).First(Function(c) c.Text = "Open"), Button).PerformClick(), AddressOf Shut)
         MainWindow.Run(fo, "butOpenOldXLS_Click", Nothing, EventArgs.Empty)
         Assert.Contains("finished", seen(1))
-        Assert.Equal(4, TestDb.Query("drare_h6_chile", "SELECT * FROM PRICE").Rows.Count)
+        Assert.Equal(5, TestDb.Query("drare_h6_chile", "SELECT * FROM PRICE").Rows.Count)
         Dim o = TestDb.Query("drare_h6_chile", "SELECT PRICE_G93, PRICE_G95, PRICE_PD, PRICE_DATE FROM OUTL ORDER BY OUTL_ID")
-        Assert.Equal({800, 850, jan10, 600}, {o.Rows(0)(0), o.Rows(0)(1), o.Rows(0)(3), o.Rows(1)(2)})
+        ' 602's PD is stored though its G93 is newer.
+        Assert.Equal({800, 850, jan10, 600, 700, jan10}, {o.Rows(0)(0), o.Rows(0)(1), o.Rows(0)(3), o.Rows(1)(2), o.Rows(1)(0), o.Rows(1)(3)})
         Assert.Empty(TestDb.Query("drare_h6_chile", "SHOW TABLES LIKE 'PRICE_TEMP'").Rows)
 
         ' The switch shows the Boliches on the map and in the list; a new outlet goes there too.
@@ -417,6 +444,15 @@ Public Class MainWindowJobsTests
         MainWindow.MapCalls(Sub() MainWindow.Run(fo, "butChile_Click", Nothing, EventArgs.Empty))
         Assert.Equal("CHILE", Utilities.Market_Name)
         Assert.Equal(3, fo.ComboIconOUTL.Items.Count)
+
+        ' The Boliches load with OUTL empty. The first Boliche has no coordinates, so the marker load
+        ' asks to plot it and stops at its padded page call; a later pick still centres the map.
+        TestDb.Exec("drare_h6_chile", "DELETE FROM OUTL; INSERT INTO BOLICHES (OUTL_ID, OUTL_NAME) VALUES (650, 'Sin')")
+        seen = Dialogs(AddressOf Shut)
+        MainWindow.MapCalls(Sub() MainWindow.Run(fo, "butChile_Click", Nothing, EventArgs.Empty))
+        Assert.Contains("doesn't have lat and Long", seen.Single())
+        Assert.Equal(3, fo.ComboIconOUTL.Items.Count)
+        Assert.Equal("CenterMap(-33.6,-70.8,10)", MainWindow.MapCalls(Sub() fo.ComboIconOUTL.SelectedIndex = 1).FirstOrDefault())
         fo.Dispose()
     End Sub
 End Class

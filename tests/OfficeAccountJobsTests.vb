@@ -64,7 +64,8 @@ Public Class OfficeAccountJobsTests
 
     <Fact>
     Public Sub Start_Excel_writes_a_sheet_per_region_with_a_block_per_outlet_and_its_competitors()
-        Dim fo = OpenWithAreas({10938, 10920, 10917})
+        ' Every TERPEL outlet with a trade area is exported, whatever its id.
+        Dim fo = OpenWithAreas({20938, 20920, 20917})
         Dim dump = Path.Combine(TestDb.OutDir, "Excel.txt")
         File.Delete(dump)
         Dim shown = TestDb.WhenShown()
@@ -76,19 +77,19 @@ Public Class OfficeAccountJobsTests
         Assert.Equal({"Región V", "Región X", "Sheet1"}, sheets.Select(Function(s) s.Substring(0, s.IndexOf(""""))).ToArray())
         Dim x = sheets(1)
         Assert.Contains("merged A1:E1", x)
-        Assert.Contains("A1: ""10917 / Sur - Calle 10917 - Comuna 10917 - Región x"" bold True, size 15, color 15", x)
+        Assert.Contains("A1: ""20917 / Sur - Calle 20917 - Comuna 20917 - Región x"" bold True, size 15, color 15", x)
         Assert.Contains("A2: ""ID"" bold True, size 14, color 15", x)
-        Assert.Contains("A3: ""10917"" bold False, size 11, color 0", x)
+        Assert.Contains("A3: ""20917"" bold False, size 11, color 0", x)
         Assert.Contains("A4: ""501"" bold False, size 11, color 20", x)
         Assert.Contains("C4: ""Calle 501""", x)
         ' Two blank rows, then the next outlet's block with the outlet first and its competitors.
-        Assert.Contains("A7: ""10938 / Norte - Calle 10938 - Comuna 10938 - Región X""", x)
-        Assert.Contains("A9: ""10938""", x)
+        Assert.Contains("A7: ""20938 / Norte - Calle 20938 - Comuna 20938 - Región X""", x)
+        Assert.Contains("A9: ""20938""", x)
         Assert.Contains("A10: ""501"" bold False, size 11, color 20", x)
         Assert.Contains("A11: ""502"" bold False, size 11, color 0", x)
         Assert.DoesNotContain("A12:", x)
         ' No address: the title leaves it out, and no name falls back to the suburb.
-        Assert.Contains("A1: ""10920 / Comuna 10920 - Comuna 10920 - Región V\r""", sheets(0))
+        Assert.Contains("A1: ""20920 / Comuna 20920 - Comuna 20920 - Región V\r""", sheets(0))
         Assert.DoesNotContain("A4:", sheets(0))
         fo.Dispose()
     End Sub
@@ -96,6 +97,7 @@ Public Class OfficeAccountJobsTests
     <Fact>
     Public Sub Start_Power_Point_makes_a_slide_per_outlet_with_its_map_and_competitor_table()
         Dim fo = OpenWithAreas({40168, 1, 2})
+        TestDb.Exec(Db, "UPDATE OUTL SET ADDRESS_PRIMARY=NULL WHERE OUTL_ID=502")
         Dim folder = Path.Combine(TestDb.OutDir, "C:", "DORVANEX", "DORVANEX Presentations")
         Directory.CreateDirectory(folder)
         File.Delete(Path.Combine(folder, "MyPPt.ppt"))
@@ -117,6 +119,27 @@ Public Class OfficeAccountJobsTests
         Assert.Contains("row 2 height 15: | ""501"" (ARIAL 7, bold msoFalse, shadow msoFalse, color 0, align ppAlignCenter) | ""SHELL""", deck)
         Assert.Contains("row 3 height 15: | ""502""", deck)
         Assert.DoesNotContain("row 4", deck)
+        fo.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Power_Point_form_makes_a_slide_per_outlet_with_its_line_and_the_other_outlets_of_its_area()
+        Dim fo = OpenWithAreas({40168, 1, 2})
+        Dim folder = Path.Combine(TestDb.OutDir, "c:", "MyPP")
+        Directory.CreateDirectory(folder)
+        File.Delete(Path.Combine(folder, "MyPPt.ppt"))
+        Using f As New FrmPowerpoint
+            f.Show()
+        End Using
+        Dim slide = File.ReadAllText(Path.Combine(folder, "MyPPt.ppt")).Split({"Slide "}, StringSplitOptions.None)
+        ' Outlets 1, 2 and 40168 in turn: the title, the outlet's line, then its area's other outlets.
+        Assert.Equal(4, slide.Length)
+        Assert.Contains("Title at 36,21.6 size 648x90 | ""ID Name Address Comuna and region""", slide(1))
+        Assert.Contains("Text at 0,0 size 0x0 | ""2 - Calle 2 - Comuna 2 - x""", slide(2))
+        Assert.DoesNotContain("row 2", slide(1))
+        Assert.Contains("row 2 height 0: | ""501"" ( 18, bold msoFalse, shadow msoFalse, color 0, align 0) | ""SHELL""", slide(2))
+        Assert.DoesNotContain("row 3", slide(2))
+        Assert.Contains("row 3 height 0: | ""502""", slide(3))
         fo.Dispose()
     End Sub
 
@@ -192,6 +215,8 @@ Public Class OfficeAccountJobsTests
             f.butFile.PerformClick()
             ' Full paths here hold "/", which the job warns of before it uploads all the same.
             Dim shown = TwoShown(Nothing, Nothing)
+            f.Button1.PerformClick()
+            ' A second click while the upload runs is ignored.
             f.Button1.PerformClick()
             For i = 1 To 100
                 If Not shown().EndsWith("#") Then Exit For

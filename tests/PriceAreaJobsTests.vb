@@ -73,6 +73,9 @@ Public Class PriceAreaJobsTests
     Public Sub Create_zones_joins_outlets_sharing_competitors_and_saves_the_hulls_the_page_sends_back()
         Dim fo = Open()
         Dim f = Opened(Of frmCreatePricing)(fo, "CreateZonesToolStripMenuItem_Click")
+        Member(f, "TextBox1").Text = ""
+        Assert.Contains("Please enter a number", Said(Sub() Click(f, "Button1_Click")))
+        Member(f, "TextBox1").Text = "2"
         Dim msg As String = Nothing
         Dim calls = MainWindow.MapCalls(Sub() msg = Said(Sub() Click(f, "Button1_Click")))
         Assert.Contains("finished creating the Price Areas", msg)
@@ -208,6 +211,12 @@ Public Class PriceAreaJobsTests
         Assert.Equal("1 1 123 0 ", q(11))
         Assert.Equal("1 1 -1000 1 ", q(12))
         Assert.Equal("1 1 0 1 new", q(14))
+        ' The new row now stands for its own record, which a second save updates.
+        grid.Rows(3).Cells("COMMENTS").Value = "newer"
+        edited(3)
+        Said(Sub() Click(f, "Button1_Click"))
+        Assert.Equal("1 1 0 1 newer", q(14))
+        Assert.Equal(1, TestDb.Query(Db, "SELECT * FROM PZ WHERE COMMENTS='newer'").Rows.Count)
         f.Close()
         sz.Close()
         fo.Dispose()
@@ -227,6 +236,10 @@ Public Class PriceAreaJobsTests
         Assert.Contains("exclude the row", Said(Sub() Click(f, "Button3_Click"), Yes()))
         Assert.Equal(3, TestDb.Query(Db, "SELECT ZONE_ID FROM PZ WHERE ID=2").Rows(0)(0))
         Assert.Equal(1, TestDb.Query(Db, "SELECT ZONE_ID FROM PZ WHERE ID=1").Rows(0)(0))
+        ' With no row chosen there is nothing to exclude.
+        grid.CurrentCell = Nothing
+        Assert.Contains("exclude the row", Said(Sub() Click(f, "Button3_Click"), Yes()))
+        Assert.Equal(3, TestDb.Query(Db, "SELECT MAX(ZONE_ID) FROM PZ").Rows(0)(0))
         f.Close()
         fo.Dispose()
     End Sub
@@ -250,6 +263,12 @@ Public Class PriceAreaJobsTests
             Dim calls = MainWindow.MapCalls(Sub() Said(Sub() Click(f, s.Item1)))
             Assert.Same(zones(s.Item2), tv.SelectedNode)
             Assert.StartsWith("PriceZonesChargePoints(" & s.Item3 & ",", calls(1))
+        Next
+        ' The root has no siblings to step through.
+        tv.SelectedNode = tv.Nodes(0)
+        For Each b In {"tsbFirstNode_Click", "tsbLastNode_Click"}
+            Click(f, b)
+            Assert.Same(tv.Nodes(0), tv.SelectedNode)
         Next
         f.Close()
         fo.Dispose()
@@ -295,6 +314,17 @@ Public Class PriceAreaJobsTests
         Assert.Equal({"CancelEditPolygonePriceZones()", "PriceZonesClear()"}, calls)
         Assert.Equal("Edit", butEdit.Text)
         Assert.False(txt.Visible)
+
+        ' Cancel keeps editing zone 1: the selection goes back to it, and the window stays open.
+        cbo.SelectedIndex = 0
+        butEdit.Text = "Save"
+        txt.Tag = cbo.SelectedValue
+        Dim cancel = Sub(m As Form) m.DialogResult = DialogResult.Cancel
+        Assert.Contains("save the changes", Said(Sub() cbo.SelectedIndex = 1, cancel))
+        Assert.Equal({0, "Save"}, {cbo.SelectedIndex, butEdit.Text})
+        Assert.Contains("save before exit", Said(Sub() f.Close(), cancel))
+        Assert.True(f.Visible)
+        butEdit.Text = "Edit"
         f.Close()
         fo.Dispose()
     End Sub
@@ -323,6 +353,13 @@ Public Class PriceAreaJobsTests
         Dim calls = UpToPaddedMapCall(Sub() Click(f, "Button1_Click"))
         Assert.Equal({"PriceZonesClear()", "PriceZonesChargePoints(-33.39,-70.59,0)", "PriceZonesChargePoints(-33.42,-70.59,1)", "PriceZonesChargePoints(-33.42,-70.62,2)"}, calls)
         Assert.Equal({"SHELL"}, Curves(f)) ' a zone only outlines; the chart stays
+
+        ' Of six brands the first five are drawn.
+        TestDb.AddOutlet(Db, 21, "Copec", "COPEC", -33.7, -70.9)
+        TestDb.AddOutlet(Db, 22, "Petro", "PETROBRAS", -33.8, -71)
+        TestDb.Exec(Db, "INSERT INTO PRICE (OUTL_ID, DATE1, PRODUCT_ID, PRICE) SELECT OUTL_ID, DATE1, 1, 700 FROM (SELECT 21 OUTL_ID UNION SELECT 22) o, (SELECT DISTINCT DATE1 FROM PRICE) d")
+        Assert.Equal(Nothing, Said(Sub() fo.PriceChartShowSelected("OUTL_ID=1 or OUTL_ID=3 or OUTL_ID=11 or OUTL_ID=12 or OUTL_ID=21 or OUTL_ID=22 or ")))
+        Assert.Equal(5, Curves(f).Length)
         f.Close()
         fo.Dispose()
     End Sub

@@ -93,6 +93,8 @@ Public Class TradeAreaJobsTests
     Public Sub Save_by_an_existing_name_reuses_that_area_and_drops_its_old_vertices_and_outlets()
         Dim fo = Open(AddressOf AddArea)
         fo.LoadOUTL()
+        ' With no outlet to list, the area is saved by its name.
+        TestDb.Exec(Db, "DELETE FROM OUTL")
         Chain(Sub(f)
                   Dim s = DirectCast(f, frmPolygonosSave)
                   s.RadioButton2.Checked = True
@@ -276,16 +278,19 @@ Public Class TradeAreaJobsTests
         Dim fo = Open(Sub()
                           TestDb.AddOutlet(Db, 10, "Quad", "QUADATOR", -33.45, -70.65)
                           TestDb.AddOutlet(Db, 11, "Quad RM", "QUADATOR", -33.46, -70.66, region:="RM")
+                          TestDb.AddOutlet(Db, 12, "Quad2", "QUADATOR", -33.47, -70.67)
                           ' One feeder within a conversion rate of 5: the draw looks again without the limit.
                           TestDb.Exec(Db, "INSERT INTO CR (FR_OUTL_ID, TO_OUTL_ID, CONV_RATE) VALUES (2, 10, 3), (3, 10, 8)")
                       End Sub)
         Click(fo, "TAAutomatitazionToolStripMenuItem_Click")
         Dim a = OpenForm(Of frmTAautomatization)()
-        Assert.Equal({"10 / Quad"}, a.ComboBox1.Items.Cast(Of DataRowView).Select(Function(r) r(1).ToString()))
+        Assert.Equal({"10 / Quad", "12 / Quad2"}, a.ComboBox1.Items.Cast(Of DataRowView).Select(Function(r) r(1).ToString()))
         Dim calls = UpToPaddedMapCall(Sub() Click(a, "Button1_Click"))
         Assert.Equal("clearOverlayperimeterCircle()", calls(0))
         ' A box of 4 points around the outlet and around each of the 2 feeders (TA_CR_Show is padded).
         Assert.Equal(12, calls.Skip(1).Count(Function(c) c.StartsWith("PriceZonesChargePoints(")))
+        ' Another store picked before Save: the area drawn is still saved for outlet 10.
+        a.ComboBox1.SelectedIndex = 1
         UpToPaddedMapCall(Sub() Click(a, "Button2_Click"))
         Assert.Equal(1, Utilities.AREAS_ID)
         Assert.Equal("1,10,10 / Quad,1", Rows("select AREA_ID, OUTL_ID, Area_Name, Deletable from AREAS"))
@@ -306,11 +311,12 @@ Public Class TradeAreaJobsTests
 
     <Fact>
     Public Sub New_Traffic_point_is_added_through_the_traffic_form_and_reloaded()
-        Dim fo = Open()
+        ' A point whose traffic is all unknown is reloaded too.
+        Dim fo = Open(Sub() TestDb.Exec(Db, "INSERT INTO FLUJOS (ID, LatiY, LongX, GASOLINE_TRAFFIC, GNV_TRAFFIC, DIESEL_TRAFFIC) VALUES (0, -33.3, -70.3, NULL, NULL, NULL)"))
         fo.addNewPointTraffic("0", "0")
         Chain(Sub(f)
                   Dim t = DirectCast(f, frmEditTraffic)
-                  Assert.False(t.Button1.Visible)
+                  Assert.False(t.Button2.Visible) ' nothing to delete yet
                   t.cboSite1.SelectedIndex = 1
                   t.cboPrimSec1.SelectedIndex = 0
                   t.cboSite2.SelectedIndex = 2
@@ -323,9 +329,9 @@ Public Class TradeAreaJobsTests
               End Sub)
         ' The reload ends by showing the traffic markers, whose Push_Flujos_Markers is padded.
         UpToPaddedMapCall(Sub() fo.addNewPointTraffic("-33.45", "-70.65"))
-        Assert.Equal("1,Dos,Alameda,-33.45,-70.65,2,1,3,,1200,0,300,4,7", Rows("select ID, Nombre_OUTL, StreetName, LatiY, LongX, SiteID_1, PrimSec_1, SiteID_2, PrimSec_2, GASOLINE_TRAFFIC, GNV_TRAFFIC, DIESEL_TRAFFIC, TC_Territory, TC_Order from FLUJOS"))
-        Assert.Equal(1, fo.Num_Flujos)
-        Assert.Equal(-33.45, fo.FlujosLatitudes(0))
+        Assert.Equal("1,Dos,Alameda,-33.45,-70.65,2,1,3,,1200,0,300,4,7", Rows("select ID, Nombre_OUTL, StreetName, LatiY, LongX, SiteID_1, PrimSec_1, SiteID_2, PrimSec_2, GASOLINE_TRAFFIC, GNV_TRAFFIC, DIESEL_TRAFFIC, TC_Territory, TC_Order from FLUJOS where ID=1"))
+        Assert.Equal(2, fo.Num_Flujos)
+        Assert.Equal(-33.45, fo.FlujosLatitudes(1))
         Assert.True(fo.chTraffic.Checked)
         fo.Dispose()
     End Sub

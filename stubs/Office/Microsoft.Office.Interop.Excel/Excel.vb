@@ -47,6 +47,11 @@ Namespace Microsoft.Office.Interop.Excel
             File.WriteAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Excel.txt"), sb.ToString)
         End Sub
 
+        ' Closes the workbooks without saving them.
+        Public Sub Quit()
+            Workbooks.list.Clear()
+        End Sub
+
         Private Shared Function RowOf(key As String) As Integer
             Return CInt(Regex.Match(key, "\d+").Value)
         End Function

@@ -136,9 +136,14 @@ Namespace Microsoft.Office.Interop.PowerPoint
             End Get
         End Property
 
-        ' The clipboard's picture itself is not kept, only its place on the slide.
+        ' The clipboard's picture itself is not kept, only its place on the slide; text on the
+        ' clipboard becomes the shape's text.
         Public Function Paste() As ShapeRange
             Dim shp As New Shape With {.Kind = "Picture"}
+            If System.Windows.Forms.Clipboard.ContainsText() Then
+                shp.Kind = "Text"
+                shp.TextFrame.TextRange.Text = System.Windows.Forms.Clipboard.GetText()
+            End If
             list.Add(shp)
             Return New ShapeRange(shp)
         End Function
