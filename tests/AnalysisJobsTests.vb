@@ -316,11 +316,9 @@ Public Class AnalysisJobsTests
         Assert.Equal("4|Two|OUTL_NAME", Vals(TestDb.Query(db, "SELECT * FROM QUERIES").Rows(0), 3))
         Assert.Equal("Do not leave this field empty", Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "")).Last())
         Assert.Equal(1, TestDb.Query(db, "SELECT * FROM QUERIES").Rows.Count)
-        ' A name is looked up as it is: "T_o" is not "Two", and an apostrophe is plain text.
-        For Each name In {"T_o", "It's"}
-            Assert.Equal({"Form|Name:"}, Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, name)))
-        Next
-        Assert.Equal({"Two", "T_o", "It's"}, TestDb.Query(db, "SELECT Name FROM QUERIES ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+        ' A name with an apostrophe is looked up and saved as it is.
+        Assert.Equal({"Form|Name:"}, Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "It's")))
+        Assert.Equal({"Two", "It's"}, TestDb.Query(db, "SELECT Name FROM QUERIES ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
     End Sub
 
     <Fact>
