@@ -250,7 +250,10 @@ Module BD
         Return queryDataTable(query, db)
     End Function
 
-    ''' <summary>Like QueryView, with the values bound to @p0, @p1, ... instead of joined into the text.</summary>
+    ''' <summary>
+    ''' Like QueryView, with the values bound to @p0, @p1, ... instead of joined into the text; a
+    ''' select returns its rows. Errors reach the caller.
+    ''' </summary>
     Public Function QueryViewWith(ByVal query As String, ByVal ParamArray values() As Object) As DataTable
         Dim tb As New DataTable
         Connect()
@@ -261,10 +264,9 @@ Module BD
             Next
             Call New MySqlDataAdapter(cmd).Fill(tb)
             cmd.Dispose()
-        Catch ex As Exception
-            MsgBox(ex.Message)
+        Finally
+            Close()
         End Try
-        Close()
         Return tb
     End Function
 

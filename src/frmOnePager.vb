@@ -1,5 +1,4 @@
 Imports System.Globalization
-Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' The one-pager of one outlet: the row of TableName whose OUTL_ID is Utilities.nSubjectOUTL,
@@ -25,11 +24,11 @@ Public Class frmOnePager
     ''' </summary>
     Public Sub INI(ByVal isNew As Boolean, ByVal lat As Single, ByVal lon As Single)
         If Not isNew Then Return
-        outletId = CInt(RunSql("select ifnull(max(OUTL_ID), 0) + 1 from " & TableName).Rows(0)(0))
+        outletId = CInt(BD.QueryViewWith("select ifnull(max(OUTL_ID), 0) + 1 from " & TableName).Rows(0)(0))
         If lat = 0 And lon = 0 Then
-            RunSql("insert into " & TableName & " (OUTL_ID, LATY_NUM, LONX_NUM) values (@p0, @p1, @p2)", outletId, DBNull.Value, DBNull.Value)
+            BD.QueryViewWith("insert into " & TableName & " (OUTL_ID, LATY_NUM, LONX_NUM) values (@p0, @p1, @p2)", outletId, DBNull.Value, DBNull.Value)
         Else
-            RunSql("insert into " & TableName & " (OUTL_ID, LATY_NUM, LONX_NUM) values (@p0, @p1, @p2)", outletId, lat, lon)
+            BD.QueryViewWith("insert into " & TableName & " (OUTL_ID, LATY_NUM, LONX_NUM) values (@p0, @p1, @p2)", outletId, lat, lon)
         End If
     End Sub
 
@@ -39,7 +38,7 @@ Public Class frmOnePager
         Next
         Me.Text = Translated_Str(Me.Text) & " - " & outletId
 
-        tbOutlet = RunSql("select * from " & TableName & " where OUTL_ID = @p0", outletId)
+        tbOutlet = BD.QueryViewWith("select * from " & TableName & " where OUTL_ID = @p0", outletId)
         tbFields = New DataTable
         tbFields.Columns.Add("FIELD", GetType(String))
         tbFields.Columns.Add("VALUE", GetType(String))
@@ -67,7 +66,7 @@ Public Class frmOnePager
                     ' An empty cell stores NULL; other text is read as the column's own type.
                     Dim value As Object = DBNull.Value
                     If text <> "" Then value = Convert.ChangeType(text, col.DataType, CultureInfo.InvariantCulture)
-                    RunSql("update " & TableName & " set `" & col.ColumnName & "` = @p0 where OUTL_ID = @p1", value, outletId)
+                    BD.QueryViewWith("update " & TableName & " set `" & col.ColumnName & "` = @p0 where OUTL_ID = @p1", value, outletId)
                 End If
             Next
             tbFields.AcceptChanges()
@@ -80,18 +79,4 @@ Public Class frmOnePager
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
-
-    ' Runs sql on the current database with values as @p0, @p1, ...; a select returns its rows.
-    Private Function RunSql(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
-        Dim tb As New DataTable
-        Using cnx As New MySqlConnection(BD.getConnecionString())
-            Dim cmd As New MySqlCommand(sql, cnx)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Dim da As New MySqlDataAdapter(cmd)
-            da.Fill(tb)
-        End Using
-        Return tb
-    End Function
 End Class
