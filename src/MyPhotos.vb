@@ -91,44 +91,40 @@ Public Class MyPhotos
             Return False
         End Try
     End Function
-    ''' <summary>
-    ''' Handler names do not match the buttons. The Handles clause decides which letter each button
-    ''' loads.
-    ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "A.JPG")
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "B.JPG")
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "C.JPG")
     End Sub
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
+    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "D.JPG")
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
+    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "E.JPG")
     End Sub
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
+    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "F.JPG")
     End Sub
-    Private Sub ToolStripButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
+    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "G.JPG")
     End Sub
     Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "H.JPG")
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton9.Click
+    Private Sub ToolStripButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton9.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "I.JPG")
     End Sub
-    Private Sub ToolStripButton13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
+    Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "J.JPG")
     End Sub
-    Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click
+    Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "K.JPG")
     End Sub
-    Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
+    Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
         LoadWebImageToPictureBox(Me.PictureBox1, Photos_Dir & nSubjectOUTL & "L.JPG")
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -213,7 +209,7 @@ Public Class MyPhotos
         End If
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' The clipboard is cleared even when there is no image, so it ends up empty.
         Clipboard.Clear()
         If Me.PictureBox1.Image IsNot Nothing Then
@@ -221,7 +217,7 @@ Public Class MyPhotos
         End If
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim FP As New frmPhotoSortOrder
         ' The outlet is passed before the modal dialog opens.
         FP.ini_(nSubjectOUTL)
