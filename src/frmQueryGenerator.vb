@@ -91,7 +91,7 @@ Public Class frmQueryGenerator
             .ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
         End With
     End Sub
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clear.Click
+    Private Sub Clear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clear.Click
         Where_str.Text = String.Empty
         Orderby_str.Text = String.Empty
         Groupby_str.Text = String.Empty
@@ -101,7 +101,7 @@ Public Class frmQueryGenerator
         Groupby_str.Text = String.Empty
         DataGridView1.DataSource = Nothing
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Syntax.Click
+    Private Sub Syntax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Syntax.Click
         Dim MySQL As String = Build_Query()
         Try
             Dim S As DataSet = BD.queryDataSet(MySQL, "X")
@@ -126,7 +126,7 @@ Public Class frmQueryGenerator
     Private Sub Orderby_str_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Orderby_str.Leave
         focusIn = "orderby"
     End Sub
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             If (LoadQueryID > 0) Then
                 Dim result As DialogResult

@@ -275,9 +275,9 @@ Public Class AnalysisJobsTests
         Dim t = CType(CType(box("DataGridView1"), DataGridView).DataSource, DataTable)
         Assert.Equal("Uno|SHELL", Row(t, "Uno", 2))
         Assert.Equal(2, t.Rows.Count)
-        Assert.Equal({"Syntax is okay"}, Modals(Sub() Click(f, "Button2_Click")))
+        Assert.Equal({"Syntax is okay"}, Modals(Sub() Click(f, "Syntax_Click")))
 
-        Assert.Equal({"Form|Name:"}, Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "Two")))
+        Assert.Equal({"Form|Name:"}, Modals(Sub() Click(f, "Button2_Click"), Sub(b) Typed(b, "Two")))
         Dim saved = Function() TestDb.Query(db, "SELECT * FROM QUERIES")
         Assert.Equal("1|Two|OUTL_NAME as 'Name', P1_BR_NAME as 'Brand'|OUTL|OUTL_ID < 3||", Vals(saved().Rows(0), 7))
 
@@ -293,11 +293,11 @@ Public Class AnalysisJobsTests
 
         ' Saving a loaded query overwrites it once the user agrees.
         box("Where_str").Text = "OUTL_ID > 1"
-        Assert.Equal({"you want to override the loaded query?"}, Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) b.DialogResult = DialogResult.Yes))
+        Assert.Equal({"you want to override the loaded query?"}, Modals(Sub() Click(f, "Button2_Click"), Sub(b) b.DialogResult = DialogResult.Yes))
         Assert.Equal(1, saved().Rows.Count)
         Assert.Equal("OUTL_ID > 1", saved().Rows(0)("where"))
 
-        Click(f, "Button4_Click")
+        Click(f, "Clear_Click")
         Assert.Equal("", box("Select_str").Text & box("Where_str").Text)
         Assert.Null(CType(box("DataGridView1"), DataGridView).DataSource)
     End Sub
@@ -312,12 +312,12 @@ Public Class AnalysisJobsTests
         CType(Member(f, "Select_str"), Control).Text = "OUTL_NAME"
         CType(Member(f, "From_str"), Control).Text = "OUTL"
         Assert.Equal({"Form|Name:", "This name already exists, you want to replace it?"},
-                     Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "Two"), Sub(b) b.DialogResult = DialogResult.Yes))
+                     Modals(Sub() Click(f, "Button2_Click"), Sub(b) Typed(b, "Two"), Sub(b) b.DialogResult = DialogResult.Yes))
         Assert.Equal("4|Two|OUTL_NAME", Vals(TestDb.Query(db, "SELECT * FROM QUERIES").Rows(0), 3))
-        Assert.Equal("Do not leave this field empty", Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "")).Last())
+        Assert.Equal("Do not leave this field empty", Modals(Sub() Click(f, "Button2_Click"), Sub(b) Typed(b, "")).Last())
         Assert.Equal(1, TestDb.Query(db, "SELECT * FROM QUERIES").Rows.Count)
         ' A name with an apostrophe is looked up and saved as it is.
-        Assert.Equal({"Form|Name:"}, Modals(Sub() Click(f, "Button2_Click_1"), Sub(b) Typed(b, "It's")))
+        Assert.Equal({"Form|Name:"}, Modals(Sub() Click(f, "Button2_Click"), Sub(b) Typed(b, "It's")))
         Assert.Equal({"Two", "It's"}, TestDb.Query(db, "SELECT Name FROM QUERIES ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
     End Sub
 
