@@ -95,10 +95,8 @@ Public Class FrmStart
     Public Sub ini_Login()
         If txtLogin.Text <> "" And txtPassword.Text <> "" Then
             Dim idUser As Integer
-            Dim pwd As String
             idUser = ctrSes.autentificar(txtLogin.Text, txtPassword.Text)
             If idUser > 0 Then
-                pwd = ""
                 EntroDORVANEX = True
                 Me.Hide()
                 Dim fo As New form1
@@ -109,7 +107,7 @@ Public Class FrmStart
                 Me.Close()
 
             ElseIf idUser = 0 Then
-                ' Button1_Click chooses the model path by cboModels.Visible, so this switch
+                ' ButtonIngresar_Click chooses the model path by cboModels.Visible, so this switch
                 ' changes what the next Ok press does.
                 Me.lblLogin.Visible = False
                 Me.lblPassword.Visible = False
@@ -134,7 +132,6 @@ Public Class FrmStart
 
             idUser = ctrSes.autentificarModel(CInt(cboModels.SelectedValue))
             If idUser > 0 Then
-                Dim pwd As String = ""
                 EntroDORVANEX = True
                 Me.Hide()
                 Dim fo As New form1
@@ -149,7 +146,7 @@ Public Class FrmStart
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonIngresar.Click
+    Private Sub ButtonIngresar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonIngresar.Click
 
         ' Every press counts, including empty fields and the switch to models: presses 1 to 3 are
         ' tried, and the 4th closes the form.
@@ -175,24 +172,24 @@ Public Class FrmStart
     ''' <summary>
     ''' Enter in either text box acts as an Ok press and uses up an attempt.
     ''' </summary>
-    Private Sub TBLogin_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLogin.KeyPress
+    Private Sub txtLogin_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLogin.KeyPress
 
         Dim KeyAsci As Short
         KeyAsci = CShort(Asc(e.KeyChar))
 
         Select Case KeyAsci
             Case 13
-                Button1_Click(ButtonIngresar, EventArgs.Empty)
+                ButtonIngresar_Click(ButtonIngresar, EventArgs.Empty)
         End Select
     End Sub
 
-    Private Sub TBPassword_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPassword.KeyPress
+    Private Sub txtPassword_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPassword.KeyPress
         Dim KeyAsci As Short
         KeyAsci = CShort(Asc(e.KeyChar))
 
         Select Case KeyAsci
             Case 13
-                Button1_Click(ButtonIngresar, EventArgs.Empty)
+                ButtonIngresar_Click(ButtonIngresar, EventArgs.Empty)
         End Select
     End Sub
 

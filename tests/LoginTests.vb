@@ -59,7 +59,7 @@ Public Class LoginTests
 
         shown = TestDb.AllShown()
         For i = 1 To 4
-            MainWindow.Run(f, "Button1_Click", f.ButtonIngresar, EventArgs.Empty)
+            MainWindow.Run(f, "ButtonIngresar_Click", f.ButtonIngresar, EventArgs.Empty)
         Next
         seen = shown()
         Assert.Equal(4, seen.Count)
