@@ -5,10 +5,8 @@ Imports Microsoft.Office.Interop
 ''' before the form is shown.
 ''' </summary>
 Public Class FrmPowerpoint
-    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Protected Sub FrmPowerpoint_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim ppApp As New PowerPoint.ApplicationClass   'initiate the objects
-        Dim ppDemoSlides(30) As PowerPoint.Slide
-        Dim ppDemoPath As String = "c:/MyPP/MyPPt.ppt"
 
         Dim ppDemoPresentation As PowerPoint.Presentation
         ppDemoPresentation = ppApp.Presentations.Add(Microsoft.Office.Core.MsoTriState.msoCTrue)
@@ -28,8 +26,6 @@ Public Class FrmPowerpoint
             Dim Tabla_Area As DataTable = BD.QueryViewWith("Select OUTL.OUTL_ID as ID, OUTL.P1_BR_NAME as Marca From OUTL inner join AREAS_OUTL on (OUTL.OUTL_ID=AREAS_OUTL.OUTL_ID) inner join AREAS on (AREAS.AREA_ID=AREAS_OUTL.AREA_ID) Where AREAS.OUTL_ID=@p0 And OUTL.OUTL_ID<>@p0", Tabla_Demo.Rows(i)("OUTL_ID"))
             ' A header row, then a row for each outlet.
             Dim tableShape = ppSlide.Shapes.AddTable(Tabla_Area.Rows.Count + 1, Tabla_Area.Columns.Count, 50, 100, 300)
-            Dim tbl As PowerPoint.Table
-            tbl = tableShape.Table
             Dim shp As Object = tableShape.Table
             shp.Cell(1, 1).Shape.TextFrame.TextRange.Text = Tabla_Area.Columns(0).ColumnName
             shp.Cell(1, 2).Shape.TextFrame.TextRange.Text = Tabla_Area.Columns(1).ColumnName
@@ -43,7 +39,6 @@ Public Class FrmPowerpoint
             Next
 
             shp = Nothing
-            tbl = Nothing
 
         Next
         ppApp.Presentations(1).SaveAs("c:/MyPP/MyPPt.ppt", PowerPoint.PpSaveAsFileType.ppSaveAsDefault, Microsoft.Office.Core.MsoTriState.msoTriStateMixed)

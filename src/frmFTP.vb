@@ -38,8 +38,8 @@ Public Class frmFTP
                         Dim bm As New Bitmap(files(fileIndex))
                         Dim SaveWidth As Integer = 1024
                         Dim SaveHeight As Integer = 768
-                        Dim intNewWidth As Integer = CInt(Val(SaveWidth))
-                        Dim intNewHeight As Integer = CInt(Val(SaveHeight))
+                        Dim intNewWidth As Integer = SaveWidth
+                        Dim intNewHeight As Integer = SaveHeight
                         Dim flScale As Single = 0
                         ' A square image takes the vertical branch. Landscape: 3000×2000 gives a
                         ' scale of 2.93, so 1024×683. Portrait: 1500×2000 gives 2000/768 = 2.604,
@@ -47,12 +47,12 @@ Public Class frmFTP
                         ' 1024×768.
                         If bm.Width > bm.Height Then
                             'horizontal
-                            flScale = CType(bm.Width / CDbl(SaveWidth), Single)
+                            flScale = CType(bm.Width / SaveWidth, Single)
                             intNewWidth = CInt(bm.Width / flScale)
                             intNewHeight = CInt(bm.Height / flScale)
                         Else
                             'vertical 
-                            flScale = CType(bm.Height / CDbl(SaveHeight), Single)
+                            flScale = CType(bm.Height / SaveHeight, Single)
                             intNewWidth = CInt(bm.Width / flScale)
                             intNewHeight = CInt(bm.Height / flScale)
                         End If
@@ -169,7 +169,7 @@ Public Class frmFTP
         txtfile.Text = archseleccdoc
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFTP_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' An empty SETTINGS table makes Rows(0) throw, which lands in the same message below.
             path = NZ(BD.QueryView("select PHOTOS_UPLOAD_PATH FROM SETTINGS", "").Rows(0)(0), "")
