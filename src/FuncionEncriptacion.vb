@@ -31,7 +31,7 @@ Public Class FuncionEncriptacion
         Dim cls As Integer
         Dim Cle As Integer
 
-        Dim EncriptarStr As String = ""
+        Dim result As String = ""
         If Len(A) > 0 Then
             For cls = 1 To Len(S)
                 Cle = AscW(Mid(S, cls, 1))
@@ -45,12 +45,12 @@ Public Class FuncionEncriptacion
                     Cle = 256 + Cle
                 End If
 
-                EncriptarStr = EncriptarStr & ChrW(Cle)
+                result = result & ChrW(Cle)
             Next
         Else
-            EncriptarStr = S
+            result = S
         End If
-        Return EncriptarStr
+        Return result
     End Function
 
 End Class

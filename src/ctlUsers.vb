@@ -51,8 +51,7 @@ Public Class ctlUsers
 
 
     Public Function getModels() As DataTable
-        Dim dt As DataTable = clsUsu.getModels()
-        Return dt
+        Return clsUsu.getModels()
 
 
     End Function
