@@ -17,7 +17,6 @@ Partial Public Class form1
         ' FIELD ranks regions in the listed order, and a region not in the list gets 0 and sorts
         ' first. Rows must stay grouped by region, because a new sheet starts whenever the region
         ' changes and a region that came back later would get a second sheet with the same name.
-        Dim sheet As Integer
         Dim xlApp As Microsoft.Office.Interop.Excel.Application
 
         Dim xlWorkBook As Microsoft.Office.Interop.Excel.Workbook

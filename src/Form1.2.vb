@@ -1,7 +1,6 @@
 Option Explicit On
 Imports DrareDor.MISAVEL.WebControlInWinforms
 Imports System.Deployment.Application
-Imports DrareDor.SellarixModule
 Imports ZedGraph
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Printing

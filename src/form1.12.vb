@@ -2,13 +2,8 @@ Imports System.Data.SqlClient
 Imports MySql.Data.MySqlClient
 Imports MySql.Data
 Imports Ionic.Zip
-Imports DrareDor.ZedGraph
 Imports System.IO.StreamWriter
 Imports System.Runtime.InteropServices
-Imports ExcelAutoFormat = Microsoft.Office.Interop.Excel.XlRangeAutoFormat
-Imports ExcelChartType = Microsoft.Office.Interop.Excel.XlChartType
-Imports ExcelColorIndex = Microsoft.Office.Interop.Excel.XlColorIndex
-Imports ExcelHAlign = Microsoft.Office.Interop.Excel.XlHAlign
 Imports Microsoft.Office.Interop
 Imports System
 

@@ -17,7 +17,6 @@ Partial Public Class form1
     Implements MISAVEL.WebControlInWinforms.IMapControlInteractable
 
     Protected Sub Page_LoadPowerPoint()
-        Dim oSld As Microsoft.Office.Interop.PowerPoint.Slide
         Dim pptSlides() As PowerPoint.Slide
         Dim pptBusinessReviews As New PowerPoint.Application
         ReDim pptSlides(30)

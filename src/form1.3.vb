@@ -5,7 +5,6 @@ Imports DrareDor.form1
 Imports Ionic.Zip
 Imports System.Xml.XPath
 
-Imports Microsoft.ReportingServices.RdlExpressions.ExpressionHostObjectModel
 Imports Microsoft.Office.Interop
 
 Imports System.IO

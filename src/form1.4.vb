@@ -2,7 +2,6 @@ Imports System.Drawing.Printing
 Imports ZedGraph
 Imports DrareDor.MISAVEL
 Imports System.Threading.Thread
-Imports DrareDor.MISAVEL.StringEnhancer
 
 
 Partial Public Class form1

@@ -1,13 +1,10 @@
 Imports ZedGraph
-Imports Microsoft.Reporting.WinForms
 Imports Excel = Microsoft.Office.Interop.Excel                      'Libreria para Autometizar los Reportes Exceles
 Imports System.Data.Odbc
 Imports System.Data.OleDb
-Imports RKLib.ExportData
 Imports Microsoft.Office.Interop
 Imports System.Drawing.Printing
 Imports DrareDor.MISAVEL.WebControlInWinforms
-Imports DrareDor.MISAVEL.ModalAttribute
 
 
 Partial Public Class form1
@@ -27,7 +24,6 @@ Partial Public Class form1
         End If
 
         'Create Tactics Dictionaries Arrays
-        Dim OUTL_DATA_ROW As DataRow
         Dim OUTL_DATA_SET As DataSet
         Dim OutletYesQuery As String
         ' Both values stay fixed in this method, so every join and offer filter is built for

@@ -1,9 +1,5 @@
-Imports DrareDor.ArcGIS.WebMap2Excel
-Imports DrareDor.ArcGIS.WebMap2XLS
-Imports DrareDor.MISAVEL.Movies
 Imports DrareDor.MISAVEL.WebControlInWinforms
 Imports System.IO
-Imports DrareDor.WorkSheets
 Imports Microsoft.Office.Interop
 Imports System.Data.OleDb
 Imports System.Drawing.Imaging
