@@ -208,7 +208,7 @@ Partial Public Class form1
 
     End Sub
 
-    Private Sub ChangePasswordToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangePasswordToolStripMenuItem.Click
+    Private Sub ChangePasswordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangePasswordToolStripMenuItem.Click
 
         Dim changePassword As New frmChangePassword
         changePassword.setUserId(UserId)

@@ -444,7 +444,7 @@ Partial Public Class form1
 
 #End Region
 
-    Private Sub Timer1_Tick1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerADDRESS.Tick
+    Private Sub TimerADDRESS_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerADDRESS.Tick
         Dim args(1) As Object
         ' Each tick sends one address to the map script, so the timer interval spaces out the
         ' geocoding calls. tb must hold ADDRESS_PRIMARY, CITY and OUTL_Id.
@@ -478,7 +478,7 @@ Partial Public Class form1
     End Sub
 
 #Region "Pestaña Mapa"
-    Private Sub butChile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butChileBoliche.Click
+    Private Sub butChileBoliche_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butChileBoliche.Click
         ' flagLabel stays False while cboLabel is refilled and turns True only after both
         ' branches finish.
         flagLabel = False

@@ -73,7 +73,7 @@ Partial Public Class form1
 
     End Sub
 
-    Private Sub LabelSize_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLabelSize.SelectedIndexChanged
+    Private Sub cboLabelSize_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLabelSize.SelectedIndexChanged
         Utilities.webBrowser1.Document.InvokeScript("changeLabelSize", New Object() {cboLabelSize.SelectedItem, Nothing})
         Combo_Labels()
     End Sub
@@ -83,7 +83,7 @@ Partial Public Class form1
         form.Show()
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboActions.SelectedIndexChanged
+    Private Sub cboActions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboActions.SelectedIndexChanged
         ' Upper bound 8 gives nine slots, and Push_Add_Perimeter receives them by position, so the
         ' order of obj(0) to obj(8) must stay as it is.
         Dim obj(8) As Object
@@ -221,7 +221,7 @@ Partial Public Class form1
         End If
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbDragTraffic.CheckedChanged
+    Private Sub chbDragTraffic_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbDragTraffic.CheckedChanged
         Dim obj(1) As Object
         obj(0) = chbDragTraffic.Checked
         Utilities.webBrowser1.Document.InvokeScript("DraggableFlujoMarker", obj)
@@ -230,7 +230,7 @@ Partial Public Class form1
 
     End Sub
 
-    Private Sub chbSecuenceCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbOrderTraffic.CheckedChanged
+    Private Sub chbOrderTraffic_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbOrderTraffic.CheckedChanged
         ' Toggling the option restarts the sequence count from 0.
         Edit_Flujos_Secuence = 0
         chbOrderTraffic.Text = "Order Traffic"

@@ -294,7 +294,7 @@ Partial Public Class form1
         Return word.Substring(0, count)
     End Function
 
-    Private Sub UpdateOUTLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmUpdateOUTL.Click
+    Private Sub tsmUpdateOUTL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmUpdateOUTL.Click
         ' AREAS_ID 0 means no trade area is loaded, so there is no polygon to test outlets
         ' against.
         If AREAS_ID = 0 Then

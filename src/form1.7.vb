@@ -199,7 +199,7 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
         End If
 
     End Sub
-    Private Sub ComboIcon1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboIconOUTL.SelectedIndexChanged
+    Private Sub ComboIconOUTL_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboIconOUTL.SelectedIndexChanged
         ' Every exception in this handler is swallowed, including a store query that returns no
         ' rows, and it ends the loading.
         Try

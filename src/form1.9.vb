@@ -307,7 +307,7 @@ Partial Public Class form1
         Utilities.webBrowser1.Document.InvokeScript("Add_Flujos_Thematic_Markers_mgr", param)
     End Sub
 
-    Private Sub ISOCROMEToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmIsochrone.Click
+    Private Sub tsmIsochrone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmIsochrone.Click
         If chbIsocrome.Checked Then
             chbIsocrome.Checked = False
             tsmIsochrone.Checked = False
@@ -399,7 +399,7 @@ Partial Public Class form1
         End If
     End Sub
 
-    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSavePlotPoly.Click
+    Private Sub tsmSavePlotPoly_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSavePlotPoly.Click
         Dim FrmPolyg As New frmPolygonosSave()
         FrmPolyg.ini_(fromWhereLabel)
         FrmPolyg.ShowDialog()

@@ -431,7 +431,7 @@ Public Class MainWindowJobsTests
         Assert.Empty(TestDb.Query("drare_h6_chile", "SHOW TABLES LIKE 'PRICE_TEMP'").Rows)
 
         ' The switch shows the Boliches on the map and in the list; a new outlet goes there too.
-        Dim calls = MainWindow.MapCalls(Sub() MainWindow.Run(fo, "butChile_Click", Nothing, EventArgs.Empty))
+        Dim calls = MainWindow.MapCalls(Sub() MainWindow.Run(fo, "butChileBoliche_Click", Nothing, EventArgs.Empty))
         Assert.Equal({"CHILE BOLICHES", "Switch EDS"}, {Utilities.Market_Name, fo.butChileBoliche.Text})
         Assert.Equal("InitializeAll()", calls(0))
         Assert.Equal("Bolicho", Args(calls(1))(2))
@@ -441,7 +441,7 @@ Public Class MainWindowJobsTests
         Assert.Equal("Outlet Data - 652", pager.Text)
         Assert.Equal(652, Row("chile", "SELECT OUTL_ID FROM BOLICHES WHERE OUTL_ID = 652")(0))
         pager.Close()
-        MainWindow.MapCalls(Sub() MainWindow.Run(fo, "butChile_Click", Nothing, EventArgs.Empty))
+        MainWindow.MapCalls(Sub() MainWindow.Run(fo, "butChileBoliche_Click", Nothing, EventArgs.Empty))
         Assert.Equal("CHILE", Utilities.Market_Name)
         Assert.Equal(3, fo.ComboIconOUTL.Items.Count)
 
@@ -449,7 +449,7 @@ Public Class MainWindowJobsTests
         ' asks to plot it and stops at its padded page call; a later pick still centres the map.
         TestDb.Exec("drare_h6_chile", "DELETE FROM OUTL; INSERT INTO BOLICHES (OUTL_ID, OUTL_NAME) VALUES (650, 'Sin')")
         seen = Dialogs(AddressOf Shut)
-        MainWindow.MapCalls(Sub() MainWindow.Run(fo, "butChile_Click", Nothing, EventArgs.Empty))
+        MainWindow.MapCalls(Sub() MainWindow.Run(fo, "butChileBoliche_Click", Nothing, EventArgs.Empty))
         Assert.Contains("doesn't have lat and Long", seen.Single())
         Assert.Equal(3, fo.ComboIconOUTL.Items.Count)
         Assert.Equal("CenterMap(-33.6,-70.8,10)", MainWindow.MapCalls(Sub() fo.ComboIconOUTL.SelectedIndex = 1).FirstOrDefault())

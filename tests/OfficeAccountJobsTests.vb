@@ -249,7 +249,7 @@ Public Class OfficeAccountJobsTests
                                      p.TextBox3.Text = c(2)
                                      p.Button1.PerformClick()
                                  End Sub, Nothing)
-            MainWindow.Run(fo, "ChangePasswordToolStripMenuItem_Click_1", Nothing, EventArgs.Empty)
+            MainWindow.Run(fo, "ChangePasswordToolStripMenuItem_Click", Nothing, EventArgs.Empty)
             Assert.Contains(c(3), shown())
         Next
         Assert.Equal(FuncionEncriptacion.EncriptarStr("n3w\'pw"), stored())

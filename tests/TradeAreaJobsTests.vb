@@ -74,7 +74,7 @@ Public Class TradeAreaJobsTests
                              DirectCast(f, frmPolygonosSave).ComboIcon1.SelectedIndex = 1
                              DirectCast(f, frmPolygonosSave).Button1.PerformClick()
                          End Sub, Ok)
-        Assert.Equal({"DistanceCalculator(False,False)"}, MainWindow.MapCalls(Sub() Click(fo, "SaveToolStripMenuItem_Click")))
+        Assert.Equal({"DistanceCalculator(False,False)"}, MainWindow.MapCalls(Sub() Click(fo, "tsmSavePlotPoly_Click")))
         Assert.Contains("frmPolygonosSave|", seen(0)())
         ' Save's SavePoly(area) is answered by the page: a vertex each, then the outlets inside.
         fo.SavePolygone(-33.4F, -70.6F, Utilities.AREAS_ID)
@@ -101,7 +101,7 @@ Public Class TradeAreaJobsTests
                   s.TextBox1.Text = "Centro"
                   s.Button1.PerformClick()
               End Sub, Ok)
-        Click(fo, "SaveToolStripMenuItem_Click")
+        Click(fo, "tsmSavePlotPoly_Click")
         Assert.Equal(5, Utilities.AREAS_ID)
         Assert.Equal("1;5", Rows("select AREA_ID from AREAS order by AREA_ID"))
         Assert.Equal("1;1", Rows("select AREA_ID from AREAS_COORDINATES"))
@@ -131,7 +131,7 @@ Public Class TradeAreaJobsTests
         Assert.True(fo.tsmSavePlotPoly.Available)
         ' TA > Save's dialog saves the edit in its Load (and closes once the page has answered SavePoly).
         Chain(Ok)
-        FormUpToPaddedMapCall(Sub() Click(fo, "SaveToolStripMenuItem_Click"))
+        FormUpToPaddedMapCall(Sub() Click(fo, "tsmSavePlotPoly_Click"))
         Assert.Equal("", Rows("select Lat from AREAS_COORDINATES where AREA_ID=1") & Rows("select OUTL_ID from AREAS_OUTL where AREA_ID=1"))
         fo.SavePolygone(-33.2F, -70.4F, 1)
         fo.LoadOUTL()
@@ -142,7 +142,7 @@ Public Class TradeAreaJobsTests
                              s.TextBox1.Text = "Norte"
                              s.Button1.PerformClick()
                          End Sub, Ok)
-        Click(fo, "SaveToolStripMenuItem_Click")
+        Click(fo, "tsmSavePlotPoly_Click")
         Assert.Contains("frmPolygonosSave|", seen(0)() & "")
         Assert.Equal(6, Utilities.AREAS_ID)
         Assert.Equal("-33.2", Rows("select Lat from AREAS_COORDINATES where AREA_ID=1"))
@@ -180,13 +180,13 @@ Public Class TradeAreaJobsTests
                           AddArea()
                           TestDb.Exec(Db, "INSERT INTO AREAS_FLUJOS (FLUJO_ID, AREA_ID) VALUES (7, 1), (8, 5)")
                       End Sub)
-        For Each handler In {"UpdateOUTLToolStripMenuItem_Click", "UpdateFlujosToolStripMenuItem_Click"}
+        For Each handler In {"tsmUpdateOUTL_Click", "UpdateFlujosToolStripMenuItem_Click"}
             Dim seen = Chain(Ok)
             Click(fo, handler)
             Assert.Contains("Please load a TA", seen(0)())
         Next
         Utilities.AREAS_ID = 1
-        UpToPaddedMapCall(Sub() Click(fo, "UpdateOUTLToolStripMenuItem_Click"))
+        UpToPaddedMapCall(Sub() Click(fo, "tsmUpdateOUTL_Click"))
         fo.SaveMarkerInPolygone("3", 1)
         Assert.Equal("3,1;3,5", Rows("select OUTL_ID, AREA_ID from AREAS_OUTL order by AREA_ID"))
         UpToPaddedMapCall(Sub() Click(fo, "UpdateFlujosToolStripMenuItem_Click"))
