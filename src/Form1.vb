@@ -198,7 +198,7 @@ Partial Public Class form1
     Private previousLng As Double
     Private previousZoom As Integer
 
-    Private frmPriceShowZones1 As frmPricesChart
+    Private frmPricesChart1 As frmPricesChart
     Private frmShowZones1 As frmPricesShowZones
 
     ''' <summary>

@@ -349,20 +349,20 @@ Partial Public Class form1
                         ' other insert into Tabla1 may happen between these two calls.
                         ID0 = BD_ACCESS.QueryView("select max(ID) from Tabla1", "Panama.mdb").Rows(0).Item(0)
 
-                        Dim n5 As String
-                        n5 = "update Tabla1 set "
+                        Dim sqlUpdate As String
+                        sqlUpdate = "update Tabla1 set "
                         ' A filled label cell names the Tabla1 column to set, and the cell beside
                         ' it gives the value. For example, "Phone:" becomes [Phone].
-                        If Not tbExcel.Rows(9).Item(0).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(9).Item(0).ToString()) & "='" & tbExcel.Rows(9).Item(1).ToString().Replace("'", "''") & "' ,"
-                        If Not tbExcel.Rows(11).Item(2).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(11).Item(2).ToString()) & "='" & tbExcel.Rows(11).Item(3).ToString().Replace("'", "''") & "' ,"
-                        If Not tbExcel.Rows(11).Item(0).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(11).Item(0).ToString()) & "='" & tbExcel.Rows(11).Item(1).ToString().Replace("'", "''") & "' ,"
-                        If Not tbExcel.Rows(13).Item(0).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(13).Item(0).ToString()) & "='" & tbExcel.Rows(13).Item(1).ToString().Replace("'", "''") & "' ,"
-                        If Not tbExcel.Rows(15).Item(0).ToString().Trim() = "" Then n5 = n5 & AccessColumnName(tbExcel.Rows(15).Item(0).ToString()) & "='" & tbExcel.Rows(15).Item(1).ToString().Replace("'", "''") & "' ,"
+                        If Not tbExcel.Rows(9).Item(0).ToString().Trim() = "" Then sqlUpdate = sqlUpdate & AccessColumnName(tbExcel.Rows(9).Item(0).ToString()) & "='" & tbExcel.Rows(9).Item(1).ToString().Replace("'", "''") & "' ,"
+                        If Not tbExcel.Rows(11).Item(2).ToString().Trim() = "" Then sqlUpdate = sqlUpdate & AccessColumnName(tbExcel.Rows(11).Item(2).ToString()) & "='" & tbExcel.Rows(11).Item(3).ToString().Replace("'", "''") & "' ,"
+                        If Not tbExcel.Rows(11).Item(0).ToString().Trim() = "" Then sqlUpdate = sqlUpdate & AccessColumnName(tbExcel.Rows(11).Item(0).ToString()) & "='" & tbExcel.Rows(11).Item(1).ToString().Replace("'", "''") & "' ,"
+                        If Not tbExcel.Rows(13).Item(0).ToString().Trim() = "" Then sqlUpdate = sqlUpdate & AccessColumnName(tbExcel.Rows(13).Item(0).ToString()) & "='" & tbExcel.Rows(13).Item(1).ToString().Replace("'", "''") & "' ,"
+                        If Not tbExcel.Rows(15).Item(0).ToString().Trim() = "" Then sqlUpdate = sqlUpdate & AccessColumnName(tbExcel.Rows(15).Item(0).ToString()) & "='" & tbExcel.Rows(15).Item(1).ToString().Replace("'", "''") & "' ,"
                         ' Dropping the last character removes the trailing comma. If no label cell
                         ' was filled, "update Tabla1 set " becomes "update Tabla1 set", so no
                         ' UPDATE is sent.
-                        n5 = n5.Substring(0, n5.Length - 1)
-                        If Not n5 = "update Tabla1 set" Then BD_ACCESS.QueryUpdate(n5 & " where ID=" & ID0, "Panama.mdb")
+                        sqlUpdate = sqlUpdate.Substring(0, sqlUpdate.Length - 1)
+                        If Not sqlUpdate = "update Tabla1 set" Then BD_ACCESS.QueryUpdate(sqlUpdate & " where ID=" & ID0, "Panama.mdb")
                     End If
                 Next
             End If

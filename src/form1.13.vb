@@ -90,8 +90,8 @@ Partial Public Class form1
         End Try
     End Sub
     Private Sub MarketToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MarketToolStripMenuItem.Click
-        frmPriceShowZones1 = New frmPricesChart()
-        frmPriceShowZones1.Show()
+        frmPricesChart1 = New frmPricesChart()
+        frmPricesChart1.Show()
     End Sub
     Private Sub ToolStripStatusLabel5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabel5.Click
         Dim args As Object() = New Object() {previousLat, previousLng, previousZoom}
@@ -151,7 +151,7 @@ Partial Public Class form1
             Exit Sub
         End If
         selected = selected.Substring(0, selected.Length - 3)
-        frmPriceShowZones1.setSelected(selected)
+        frmPricesChart1.setSelected(selected)
     End Sub
     Sub PriceShowSelected(ByVal selected As String, ByVal level As Integer, ByVal myOUTL As String) Implements MISAVEL.WebControlInWinforms.IMapControlInteractable.PriceShowSelected
         If selected.Length = 0 Then 'no da el id porque d click fuera de lugar
@@ -319,24 +319,24 @@ Partial Public Class form1
         frm.Show()
     End Sub
     Private Sub SaveWindowAsImageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveWindowAsImageToolStripMenuItem.Click
-        Dim FolderBrowserDialog1 As New SaveFileDialog()
+        Dim SaveFileDialog1 As New SaveFileDialog()
 
-        With FolderBrowserDialog1
+        With SaveFileDialog1
             .Filter = "Image files (*.jpg)|*.jpg|All files (*.*)|*.*"
             .FilterIndex = 1
             .InitialDirectory = "C:\"
             .Title = "Save Windows"
             .CheckFileExists = False
         End With
-        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            pathSavePic = FolderBrowserDialog1.FileName
+        If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            pathSavePic = SaveFileDialog1.FileName
             Dim oTimer As New System.Windows.Forms.Timer(components)
             oTimer.Interval = 200
             oTimer.Enabled = True
 
             AddHandler oTimer.Tick, AddressOf TimerSaveEventHandler
         End If
-        FolderBrowserDialog1 = Nothing
+        SaveFileDialog1 = Nothing
     End Sub
     Private Sub SaveWindowOnClipboardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveWindowOnClipboardToolStripMenuItem.Click
 

@@ -194,7 +194,7 @@ Partial Public Class form1
         Dim TZ As New DataTable
         Dim TZC As DataView
         Dim zon As Integer
-        Dim color As Single
+        Dim zoneValue As Single
 
         ' The coordinates are loaded once and kept. The query runs again only while the cached
         ' table has no rows.
@@ -232,18 +232,18 @@ Partial Public Class form1
                     Utilities.webBrowser1.Document.InvokeScript("ZONES", paramIni)
                 Next
                 Dim param(1) As Object 'Repetitivo
-                color = CSng(TZ.Rows(zon).Item(theme))
+                zoneValue = CSng(TZ.Rows(zon).Item(theme))
                 ' There are five equal bands of max. With max = 1000, 150 gives #CCCCCC, 500 gives
                 ' #66FF99 and 900 gives #CC6666.
-                If color <= max * 0.2 Then
+                If zoneValue <= max * 0.2 Then
                     param(0) = "#CCCCCC"
-                ElseIf color <= max * 0.4 And color > max * 0.2 Then
+                ElseIf zoneValue <= max * 0.4 And zoneValue > max * 0.2 Then
                     param(0) = "#CCFFCC"
-                ElseIf color <= max * 0.6 And color > max * 0.4 Then
+                ElseIf zoneValue <= max * 0.6 And zoneValue > max * 0.4 Then
                     param(0) = "#66FF99"
-                ElseIf color <= max * 0.8 And color > max * 0.6 Then
+                ElseIf zoneValue <= max * 0.8 And zoneValue > max * 0.6 Then
                     param(0) = "#9999FF"
-                ElseIf color <= max And color > max * 0.8 Then
+                ElseIf zoneValue <= max And zoneValue > max * 0.8 Then
                     param(0) = "#CC6666"
                 End If
                 Utilities.webBrowser1.Document.InvokeScript("END_ZONES_THEMATIC", param)
