@@ -99,7 +99,6 @@ Partial Public Class form1
                     .Range("A" & rows & ":E" & rows).Interior.ColorIndex = 15
 
                     rows = rows + 1
-                    Dim Color As Integer = rows
                     Dim Change_Color As Integer = 0
                     For Each Row As DataRow In dt_ID_store.Rows
                         .Range("A" & rows.ToString).Value = Row("ID")
@@ -147,7 +146,7 @@ Partial Public Class form1
         Dim List(0) As Object
 
         ' KML_DIR must end with a path separator, because the file name is appended directly.
-        List(0) = (KML_DIR & "Hokkaido2009.kml").ToString
+        List(0) = KML_DIR & "Hokkaido2009.kml"
         webBrowser1.Document.InvokeScript("SET_THEME_KML", List)
 
     End Sub

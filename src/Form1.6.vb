@@ -125,9 +125,9 @@ Partial Public Class form1
 
             ' Interval 900000 ms is 15 minutes of no keyboard or mouse input. Only users other
             ' than DORVANEX have it enabled.
-            inactivityMonitor = MC.MonitorCreator.CreateInstance(CType(3, MC.MonitorType))
+            inactivityMonitor = MC.MonitorCreator.CreateInstance(MC.MonitorType.ApplicationMonitor)
             ' Elapsed is raised on the form's UI thread, so TimeElapsed can touch controls.
-            inactivityMonitor.SynchronizingObject = CType(Me, System.ComponentModel.ISynchronizeInvoke)
+            inactivityMonitor.SynchronizingObject = Me
             inactivityMonitor.MonitorKeyboardEvents = True
             inactivityMonitor.MonitorMouseEvents = True
             inactivityMonitor.Interval = 900000
@@ -163,7 +163,7 @@ Partial Public Class form1
                 Dim Files As ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(Logos_Dir, Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, "*.bmp")
                 ' ReDim takes an upper bound, so this gives Files.Count + 1 slots. Only the first
                 ' i are filled; the rest stay Nothing.
-                ReDim PhotoListName(CInt(Files.Count))
+                ReDim PhotoListName(Files.Count)
                 i = 0
 
                 For Each fileName In My.Computer.FileSystem.GetFiles(Logos_Dir, Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, "*.bmp")

@@ -21,12 +21,12 @@ Partial Public Class form1
         ' One single-element array is reused for both script calls. InvokeScript passes its
         ' elements positionally.
         Dim param(0) As Object
-        If old_cluster_zoom <> CInt(My.Settings.Setting_cluster_Zoom) Then
-            param(0) = CInt(My.Settings.Setting_cluster_Zoom)
+        If old_cluster_zoom <> My.Settings.Setting_cluster_Zoom Then
+            param(0) = My.Settings.Setting_cluster_Zoom
             webBrowser1.Document.InvokeScript("Settings_Cluster_Zoom", param)
         End If
-        If old_label_zoom <> CInt(My.Settings.Setting_Label_Zoom) Then
-            param(0) = CInt(My.Settings.Setting_Label_Zoom)
+        If old_label_zoom <> My.Settings.Setting_Label_Zoom Then
+            param(0) = My.Settings.Setting_Label_Zoom
             webBrowser1.Document.InvokeScript("Setting_Label_Zoom", param)
         End If
         ' The two translation passes must run in this order. The first query keys on the old

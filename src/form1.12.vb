@@ -23,7 +23,7 @@ Partial Public Class form1
 
         Dim cn As MySqlConnection
 
-        'Step: Load BD From Access
+        'Load BD From Access
         Dim strFile As String = ""
         Dim openFileAcess1 As New OpenFileDialog()
 

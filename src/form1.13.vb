@@ -84,7 +84,6 @@ Partial Public Class form1
                 sqlValues &= ")"
                 BD_ACCESS.QueryInsert(sqlFields & sqlValues, destFile)
             Next
-            Dim sql As String = sqlFields & sqlValues
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -100,7 +99,7 @@ Partial Public Class form1
         webBrowser1.Document.InvokeScript("zoomMap", args)
     End Sub
     Private Sub ThemeToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThemeToolStripMenuItem1.Click
-        webBrowser1.Document.InvokeScript("SET_THEME_KML", New Object() {(KML_DIR & "Income.kml").ToString()})
+        webBrowser1.Document.InvokeScript("SET_THEME_KML", New Object() {KML_DIR & "Income.kml"})
     End Sub
     Private Sub chbDragOUTL_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbDragOUTL.CheckedChanged
         webBrowser1.Document.InvokeScript("DraggableOUTLMarker", New Object() {chbDragOUTL.Checked, Nothing})

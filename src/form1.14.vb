@@ -173,7 +173,7 @@ Partial Public Class form1
             MsgBox(ex.Message)
         End Try
 
-        pptBusinessReviews.Presentations(1).SaveAs("C:\DORVANEX\DORVANEX Presentations/MyPPt.ppt", 11)
+        pptBusinessReviews.Presentations(1).SaveAs("C:\DORVANEX\DORVANEX Presentations/MyPPt.ppt", PowerPoint.PpSaveAsFileType.ppSaveAsDefault)
         pptBusinessReviews.Quit()
 
         pptBusinessReviews = Nothing

@@ -180,8 +180,7 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
         Next
         ' Labels and the marker manager are sent only after every store marker has been pushed.
         webBrowser1.Document.InvokeScript("ChartLabels", New Object() {ChartLabelsCount, P1_Vol_Label, P2_Vol_Label, P3_Vol_Label, P4_Vol_Label, P5_Vol_Label, P6_Vol_Label})
-        ' Convert.ToInt32 throws if the cluster zoom setting is not numeric.
-        webBrowser1.Document.InvokeScript("Add_Markers_mgr", New Object() {Convert.ToInt32((My.Settings.Setting_cluster_Zoom))})
+        webBrowser1.Document.InvokeScript("Add_Markers_mgr", New Object() {My.Settings.Setting_cluster_Zoom})
         If entro >= 1 Then
             markers(0) = Latitudes(ComboIconOUTL.SelectedIndex)
             markers(1) = Longitudes(ComboIconOUTL.SelectedIndex)

@@ -376,8 +376,8 @@ Partial Public Class form1
     'MAP_ELEMENTS
     Private Sub webBrowser_DocumentCompleted(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs)
 
-        webBrowser1.Document.InvokeScript("Settings_Cluster_Zoom", New Object() {Convert.ToInt32(My.Settings.Setting_cluster_Zoom)})
-        webBrowser1.Document.InvokeScript("Setting_Label_Zoom", New Object() {Convert.ToInt32(My.Settings.Setting_Label_Zoom)})
+        webBrowser1.Document.InvokeScript("Settings_Cluster_Zoom", New Object() {My.Settings.Setting_cluster_Zoom})
+        webBrowser1.Document.InvokeScript("Setting_Label_Zoom", New Object() {My.Settings.Setting_Label_Zoom})
         ComboIconOUTL.SelectedIndex = 0
         'Judge if javascript error need to be suppressed.  
 
