@@ -1,8 +1,6 @@
 #Region "Imports"
 
-Imports Microsoft.Reporting.WinForms
 Imports System.IO
-Imports DrareDor.Utils
 Imports ZedGraph
 #End Region
 
