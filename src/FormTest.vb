@@ -319,12 +319,10 @@ NextPoint:
 
         Dim Neigh As Integer
         Dim kArray As kinf()
-        Dim inx As Integer
 
         For i As Integer = Base To UBound(SNNarray)
             If SNNarray(i).Point = Point Then
                 kArray = SNNarray(i).knearest
-                inx = i
                 Exit For
             End If
         Next
@@ -422,11 +420,9 @@ Out:
 
     Public Sub StoreResults()
 
-        Dim FilePath As Object = Path & "_results.txt"
         Dim Counter As Integer
         Dim cont As Integer
         Dim Drw As DataRow
-        Dim dt As Integer
 
         Dim dt2 As New DataTable
         ' The row items are filled by position, so positions 0 to 6 must match the column order of
@@ -464,7 +460,6 @@ Out:
 
         Dim args(2) As Object
 
-        dt = 0
         Counter = 0
 
         Do
@@ -495,21 +490,21 @@ Out:
         Dim Max As Double
         ' This holds the index of the largest DistTo. Because the comparison is a strict >, a tie
         ' keeps the first such index.
-        Dim MinIdx As Integer
+        Dim MaxIdx As Integer
 
         For i As Integer = Base To UBound(AuxArray)
             If i = 1 Then
                 Max = AuxArray(i).DistTo
-                MinIdx = i
+                MaxIdx = i
             Else
                 If AuxArray(i).DistTo > Max Then
                     Max = AuxArray(i).DistTo
-                    MinIdx = i
+                    MaxIdx = i
                 End If
             End If
         Next
 
-        Return MinIdx
+        Return MaxIdx
 
     End Function
 End Class
