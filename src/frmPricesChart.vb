@@ -26,7 +26,7 @@ Public Class frmPricesChart
     Dim min_vol As Double = 0
     Dim min_lvol As Double = 0
 
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPricesChart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The union appends a combined 'GASOLINE & DIESEL' entry. UNION also drops duplicate
         ' names, and with no ORDER BY the row order is whatever the server returns.
         Dim dt = BD.QueryView("Select PROD_DESC_TXT From PRODS Where Modeled=1 union select 'GASOLINE & DIESEL'", "")
@@ -103,7 +103,7 @@ Public Class frmPricesChart
         ' separately or they would pile up on each redraw.
         myPane.GraphObjList.Clear()
         ' The product name is taken by position: item n of the Producto combo is paired with entry
-        ' n of Nombre_prod, so the PRODS query in Form2_Load and the PRICE_PRODS query in
+        ' n of Nombre_prod, so the PRODS query in frmPricesChart_Load and the PRICE_PRODS query in
         ' Bind_Product_Combo must list products in the same order.
         myPane.Title.Text = "Price - " & Nombre_prod(Producto.SelectedIndex) & " - " & Utilities.Market_Name
         myPane.XAxis.Title.Text = "# Sites "
@@ -134,7 +134,6 @@ Public Class frmPricesChart
         End If
 
         Dim theData_Set As New DataTable
-        Dim brand As String = BrandSelected
         theData_Set = BD.queryDataTable(Sql_Strg)
 
         Dim list As New PointPairList
@@ -439,7 +438,7 @@ Public Class frmPricesChart
         End If
     End Function
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Resize
+    Private Sub frmPricesChart_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Resize
         SetSize()
     End Sub
 
@@ -457,7 +456,7 @@ ByVal mousePt As Point, _
 ByVal objState As ZedGraphControl.ContextMenuObjectState) Handles zg1.ContextMenuBuilder
 
         ' Define a handler when the user clicks on the menu item
-        Dim handler As EventHandler = AddressOf AddBetaPoint
+        Dim handler As EventHandler = AddressOf RemoveLabel_Click
 
         Dim item As New ToolStripMenuItem()
         item.Name = "Remove Label"
@@ -472,7 +471,7 @@ ByVal objState As ZedGraphControl.ContextMenuObjectState) Handles zg1.ContextMen
 
     End Sub
 
-    Private Sub AddBetaPoint(ByVal sender As Object, ByVal args As EventArgs)
+    Private Sub RemoveLabel_Click(ByVal sender As Object, ByVal args As EventArgs)
         ' Remove on an object not in the list does nothing, and the brand labels from MyZEDGLabels
         ' are separate objects, so they stay on the chart.
         myPane.GraphObjList.Remove(Text0)
@@ -512,9 +511,8 @@ ByVal objState As ZedGraphControl.ContextMenuObjectState) Handles zg1.ContextMen
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Dim parameters As Object()
-        Dim row As Integer = 0
 
-        ' Zone 0 is the "All Market" row added in Form2_Load and charts all outlets. For any other
+        ' Zone 0 is the "All Market" row added in frmPricesChart_Load and charts all outlets. For any other
         ' zone this handler only outlines the zone on the map and does not redraw the chart.
         If cboLocation.SelectedValue = 0 Then
             setSelected("")
@@ -524,12 +522,12 @@ ByVal objState As ZedGraphControl.ContextMenuObjectState) Handles zg1.ContextMen
         Utilities.webBrowser1.Document.InvokeScript("PriceZonesClear")
         ' Ordering by ID keeps the vertices in their stored sequence, and the loop passes that
         ' position as the third argument.
-        Dim GAICOES = BD.QueryView("Select Lat, Lon from ZONES_COORDINATES where ZONE_ID=" & cboLocation.SelectedValue & " Order by ID", "")
+        Dim coordinates = BD.QueryView("Select Lat, Lon from ZONES_COORDINATES where ZONE_ID=" & cboLocation.SelectedValue & " Order by ID", "")
 
         parameters = New Object(2) {}
-        For i = 0 To GAICOES.Rows.Count - 1
-            parameters(0) = GAICOES.Rows(i)("Lat")
-            parameters(1) = GAICOES.Rows(i)("Lon")
+        For i = 0 To coordinates.Rows.Count - 1
+            parameters(0) = coordinates.Rows(i)("Lat")
+            parameters(1) = coordinates.Rows(i)("Lon")
             parameters(2) = i
             Utilities.webBrowser1.Document.InvokeScript("PriceZonesChargePoints", parameters)
         Next
