@@ -16,7 +16,7 @@ Public Class frmEditTraffic
         edit = True
         FlujoID = ID
     End Sub
-    Private Sub frmNewTraffic_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEditTraffic_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim rsOUTL As DataTable = BD.QueryView("select OUTL_ID,OUTL_NAME,P1_BR_Name   from OUTL", "")
         Dim i, i1, ii3 As Integer

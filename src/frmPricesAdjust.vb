@@ -53,7 +53,7 @@ Public Class frmPricesAdjust
         description = desc
     End Sub
 
-    Private Sub frmUpdatePriceZones_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmPricesAdjust_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
 
             Me.Text = Me.Text + " - " + description
