@@ -39,7 +39,6 @@ Public Class frmPricesLoadZones
         Dim Points As System.Data.DataTable = BD.QueryView("Select Lat, Lon from ZONES_COORDINATES where ZONE_ID=" & cboZones.SelectedValue & " Order by ID", "")
         ' Three slots: latitude, longitude and the point's position in the outline.
         Dim args(2) As Object
-        Dim i As Integer = 0
         For index = 0 To Points.Rows.Count - 1
             args(0) = Points.Rows(index).Item("Lat")
             args(1) = Points.Rows(index).Item("Lon")
@@ -66,7 +65,6 @@ Public Class frmPricesLoadZones
             txtEditName.Tag = cboZones.SelectedValue
             Dim Points As System.Data.DataTable = BD.QueryView("Select Lat, Lon from ZONES_COORDINATES where ZONE_ID=" & cboZones.SelectedValue & " Order by ID", "")
             Dim args(2) As Object
-            Dim i As Integer = 0
             For index = 0 To Points.Rows.Count - 1
                 args(0) = Points.Rows(index).Item("Lat")
                 args(1) = Points.Rows(index).Item("Lon")

@@ -261,7 +261,6 @@ Public Class frmTreeRegion
                 MyMenu2.Items(5).Visible = True
                 Dim l As Integer = 0
                 Dim first_space As Integer = 1
-                Dim textLen As Integer = Len(NZ(Val(e.Node.Text), 1))
                 l = InStr(first_space, e.Node.Text, "/")
                 ' Stores the outlet ID read by the Mapa, Foto and Datos handlers. It holds the
                 ' last outlet clicked with either button.
@@ -484,7 +483,6 @@ Public Class frmTreeRegion
                     MyMenu2.Items(4).Visible = True
                     Dim l As Integer = 0
                     Dim first_space As Integer = 1
-                    Dim textLen As Integer = Len(NZ(Val(e.Node.Text), 1))
                     l = InStr(first_space, e.Node.Text, "/")
                     Me.Text = "STORE: " & Mid(e.Node.Text, first_space, l - first_space)
 

@@ -286,7 +286,6 @@ Public Class frmTreeViewAnalysis
 
         Dim IO1 As Integer = 0
         Dim IO2 As Integer = 1
-        Dim lenNODO1 As Integer
         Dim mySql As String
         Dim mySql1 As String
         Dim mySql2 As String
@@ -347,7 +346,6 @@ Public Class frmTreeViewAnalysis
 
             IO1 = 0
             IO2 = 1
-            lenNODO1 = Len(NZ(Val(e.Node.Text), 1))
             ' Outlet node text is built in Load as ID & "/" & name, so the text before the first
             ' "/" is the outlet ID. The text must contain a "/".
             IO1 = InStr(IO2, e.Node.Text, "/")
@@ -501,7 +499,6 @@ Public Class frmTreeViewAnalysis
 
             IO1 = 0
             IO2 = 1
-            lenNODO1 = Len(NZ(Val(e.Node.Text), 1))
             IO1 = InStr(IO2, e.Node.Text, "/")
             Me.Text = "STORE: " & Mid(e.Node.Text, IO2, IO1 - IO2)
 
