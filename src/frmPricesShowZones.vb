@@ -103,14 +103,14 @@ Public Class frmPricesShowZones
             levelNode = 0
         ElseIf Eventleft = False And (level = 2) Then
             MyOutlId = CType(tag, Integer)
-            EDS_NOMBRE = CType(text, String)
+            EDS_NOMBRE = text
             'Outlet Name
             Me.Menu1.Items(0).Visible = False
             Me.Menu1.Items(1).Visible = True
             Me.Menu1.Items(2).Visible = False
             levelNode = 2
         ElseIf Eventleft = False And (level = 1) Then
-            EDS_NOMBRE = CType(text, String)
+            EDS_NOMBRE = text
             'Outlet Name
             MyZoneId = CType(tag, Integer)
             'Outlet Id
@@ -127,7 +127,7 @@ Public Class frmPricesShowZones
             SplitContainer1.Panel2.Enabled = True
             SplitContainer1.Panel2.VerticalScroll.Enabled = True
 
-            EDS_NOMBRE = CType(text, String)
+            EDS_NOMBRE = text
             'Outlet Name
             MyZoneId = CType(tag, Integer)
             'Outlet Id
@@ -169,7 +169,7 @@ Public Class frmPricesShowZones
             SplitContainer1.Panel2.Enabled = True
             SplitContainer1.Panel2.VerticalScroll.Enabled = True
 
-            EDS_NOMBRE = CType(text, String)
+            EDS_NOMBRE = text
             'Outlet Name
             MyOutlId = CType(tag, Integer)
             'Outlet Id
@@ -230,7 +230,6 @@ Public Class frmPricesShowZones
             Exit Sub
         End If
 
-        graphPane = New GraphPane()
         graphPane = zgc.GraphPane
         graphPane.CurveList.Clear()
         graphPane.GraphObjList.Clear()

@@ -516,7 +516,7 @@ Public Class frmTreeViewAnalysis
         With imageColumn
             Dim book_image As New Drawing.Bitmap(Logos_Dir & "Terpel.bmp")
 
-            .Image = New System.Drawing.Bitmap(CType(book_image, System.Drawing.Image))
+            .Image = New System.Drawing.Bitmap(book_image)
 
             .Name = "Brand"
             .HeaderText = "Brand"
