@@ -417,7 +417,7 @@ Partial Public Class form1
         frm.Show()
     End Sub
 
-    Private Sub TAAutomatitazionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TAautomatizationToolStripMenuItem.Click
+    Private Sub TAautomatizationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TAautomatizationToolStripMenuItem.Click
         Dim frm As frmTAautomatization
         frm = New frmTAautomatization()
         frm.Show()

@@ -265,7 +265,7 @@ Public Sub workWithCheckBoxes(ByRef aux As Control, ByRef lastX As Integer, ByRe
         If IsDBNull(S) Then Return Def Else Return S
     End Function
 
-    Private Sub OUTL_CheckedChanged_1(sender As System.Object, e As EventArgs) Handles Labels.CheckedChanged, OUTL.CheckedChanged, chTraffic.CheckedChanged
+    Private Sub OUTL_CheckedChanged(sender As System.Object, e As EventArgs) Handles Labels.CheckedChanged, OUTL.CheckedChanged, chTraffic.CheckedChanged
         ' labelFlag is cleared while chbLabelsBoth is updated, so any checkbox change caused by
         ' that update is ignored by this handler.
         If labelFlag Then

@@ -282,7 +282,7 @@ Public Class TradeAreaJobsTests
                           ' One feeder within a conversion rate of 5: the draw looks again without the limit.
                           TestDb.Exec(Db, "INSERT INTO CR (FR_OUTL_ID, TO_OUTL_ID, CONV_RATE) VALUES (2, 10, 3), (3, 10, 8)")
                       End Sub)
-        Click(fo, "TAAutomatitazionToolStripMenuItem_Click")
+        Click(fo, "TAautomatizationToolStripMenuItem_Click")
         Dim a = OpenForm(Of frmTAautomatization)()
         Assert.Equal({"10 / Quad", "12 / Quad2"}, a.ComboBox1.Items.Cast(Of DataRowView).Select(Function(r) r(1).ToString()))
         Dim calls = UpToPaddedMapCall(Sub() Click(a, "Button1_Click"))
