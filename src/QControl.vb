@@ -1,4 +1,4 @@
-' Market Quality Control (Form1.15): each call checks one OUTL row and lists its faults as
+' Market Quality Control (form1.ExcelReport): each call checks one OUTL row and lists its faults as
 ' (column, message) in rows 0 .. index-1, columns 1 and 2. The list is reset on every call.
 
 Module clsQControl_JP
@@ -14,7 +14,7 @@ Module QControlHonduras
     Public Error_IndexHonduras As Integer
     Public ErrorListHonduras As String(,)
 
-    ' The Honduras map shows TYPE_BUSINESS_LK as the outlet's brand (form1.5 LoadOUTL).
+    ' The Honduras map shows TYPE_BUSINESS_LK as the outlet's brand (form1.LoadOUTL).
     Public Sub LogicChecks_Honduras(ByVal row As DataRow)
         CheckOutletRow(row, "TYPE_BUSINESS_LK", ErrorListHonduras, Error_IndexHonduras)
     End Sub

@@ -1,4 +1,4 @@
-' The four one-pagers the market code opens by name (form1.7, form1.8, form1.9, the trees). All
+' The four one-pagers the market code opens by name (form1.Events, form1.PointsAndLabels, form1.TradeAreas, the trees). All
 ' are frmOnePager; only the outlet table differs.
 
 ' Chile Boliches: its outlets are in BOLICHES.

@@ -2,7 +2,7 @@
 -- Run the server with lower_case_table_names=1 (NOTES.md): names are upper case here, the code also writes Results, test, Brand.
 -- Language columns (English, Spanish, Portuguese, Japanese, French) are named by My.Settings.Setting_Language.
 -- The code's own INSERT/UPDATE text for PZ, TACTIC and OUTL_TAC expects a sql_mode without STRICT_TRANS_TABLES.
--- PRICE_TEMP is created and dropped by form1.10.vb AbrirExcelPricing; PZ is re-created by clsPriceAreas.vb (same definition below).
+-- PRICE_TEMP is created and dropped by form1.PricesAndPhotos.vb AbrirExcelPricing; PZ is re-created by clsPriceAreas.vb (same definition below).
 
 CREATE TABLE IF NOT EXISTS SETTINGS (
   MODEL VARCHAR(20) NOT NULL DEFAULT '',
