@@ -1,7 +1,7 @@
 Imports DrareDor
 
 ''' <summary>
-''' The price areas (issue 9): Create Zones, Price Areas Show / Load / Price Chart / Clear, and the
+''' The price areas: Create Zones, Price Areas Show / Load / Price Chart / Clear, and the
 ''' Adjust window, each run through the program's own handlers on a model database of the test's own.
 ''' </summary>
 Public Class PriceAreaJobsTests
