@@ -202,7 +202,7 @@ Partial Public Class form1
             tabZONES_COORDINATES = BD.QueryView("select Lat, Lon, ZONE_ID from ZONES_COORDINATES where ZONE_ID>0", "")
         End If
 
-        TZ = BD.QueryView("select ID, ID2, Income,population,area , population/area as CrowdDensity, Lat_Ini, Lon_Ini from ZONES", "")
+        TZ = BD.QueryView("select ID, ID2, ZONE_ID, Income,population,area , population/area as CrowdDensity, Lat_Ini, Lon_Ini from ZONES", "")
         ' Theme must be one of the column names returned above before it is joined into the SQL
         ' below.
         If Not TZ.Columns.Contains(theme) Then Throw New ArgumentException("theme")
@@ -218,8 +218,9 @@ Partial Public Class form1
         For zon = 0 To TZ.Rows.Count - 1
             ' The same view is reused for every zone, and its RowFilter is replaced each time.
             TZC = tabZONES_COORDINATES.DefaultView.Table.DefaultView
-            ' The boundary file stores each zone's vertices under the zone's ID2.
-            TZC.RowFilter = "[ZONE_ID] = " & TZ.Rows(zon)("ID2")
+            ' The boundary file stores each zone's vertices under the zone's ID2, Pricing ▸ Create zones
+            ' under its ZONE_ID and leaves ID2 NULL.
+            TZC.RowFilter = "[ZONE_ID] = " & If(IsDBNull(TZ.Rows(zon)("ID2")), TZ.Rows(zon)("ZONE_ID"), TZ.Rows(zon)("ID2"))
             If TZC.Count > 0 Then
                 Dim Zon_Total As Integer
                 ' A zone is sent as INI_ZONES, then one ZONES call per vertex with its index, then

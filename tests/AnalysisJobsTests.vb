@@ -457,18 +457,21 @@ Public Class AnalysisJobsTests
 
     <Fact>
     Public Sub Theme_Income_draws_each_zone_from_its_coordinates()
-        Dim db = "drare_h8_theme"
-        Dim fo = Open(db, fill:=Sub()
-                ' As the boundary file loads them: each zone's vertices under its ID2.
-                TestDb.Exec(db, "INSERT INTO ZONES (ID, ID2, Income, population, area) VALUES (1, 11, 100, 10, 1), (2, 12, 500, 20, 1)")
-                TestDb.Exec(db, "INSERT INTO ZONES_COORDINATES (ZONE_ID, Lat, Lon) VALUES (12, -34.1, -71.1), (11, -33.1, -70.1), (11, -33.2, -70.2)")
-            End Sub)
-        ' The vertex call ZONES is padded with Nothing, which Mono's InvokeScript refuses: the vertex
-        ' it carries is the first row of the zone's view.
-        Dim calls As List(Of String) = Nothing
-        Assert.Empty(Modals(Sub() calls = UpToPaddedMapCall(Sub() Click(fo, "IncomeToolStripMenuItem1_Click"))))
-        Assert.Equal({"INI_ZONES()"}, calls)
-        Assert.Equal("-33.1|-70.1", Vals(CType(Member(fo, "tabZONES_COORDINATES"), DataTable).DefaultView(0).Row, 2))
+        ' As the boundary file loads them, each zone's vertices under its ID2; as Pricing ▸ Create zones
+        ' makes them, ID2 NULL and the vertices under ZONE_ID.
+        For Each c In {("drare_h8_theme", "ID2"), ("drare_h8_theme_pz", "ZONE_ID")}
+            Dim db = c.Item1, key = c.Item2
+            Dim fo = Open(db, fill:=Sub()
+                    TestDb.Exec(db, "INSERT INTO ZONES (ID, " & key & ", Income, population, area) VALUES (1, 11, 100, 10, 1), (2, 12, 500, 20, 1)")
+                    TestDb.Exec(db, "INSERT INTO ZONES_COORDINATES (ZONE_ID, Lat, Lon) VALUES (12, -34.1, -71.1), (11, -33.1, -70.1), (11, -33.2, -70.2)")
+                End Sub)
+            ' The vertex call ZONES is padded with Nothing, which Mono's InvokeScript refuses: the vertex
+            ' it carries is the first row of the zone's view.
+            Dim calls As List(Of String) = Nothing
+            Assert.Empty(Modals(Sub() calls = UpToPaddedMapCall(Sub() Click(fo, "IncomeToolStripMenuItem1_Click"))))
+            Assert.Equal({"INI_ZONES()"}, calls)
+            Assert.Equal("-33.1|-70.1", Vals(CType(Member(fo, "tabZONES_COORDINATES"), DataTable).DefaultView(0).Row, 2))
+        Next
     End Sub
 
     <Fact>
