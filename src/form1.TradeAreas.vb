@@ -220,7 +220,7 @@ Partial Public Class form1
             TZC = tabZONES_COORDINATES.DefaultView.Table.DefaultView
             ' The boundary file stores each zone's vertices under the zone's ID2, Pricing ▸ Create zones
             ' under its ZONE_ID and leaves ID2 NULL.
-            TZC.RowFilter = "[ZONE_ID] = " & If(IsDBNull(TZ.Rows(zon)("ID2")), TZ.Rows(zon)("ZONE_ID"), TZ.Rows(zon)("ID2"))
+            TZC.RowFilter = "[ZONE_ID] = " & NZ(TZ.Rows(zon)("ID2"), TZ.Rows(zon)("ZONE_ID"))
             If TZC.Count > 0 Then
                 Dim Zon_Total As Integer
                 ' A zone is sent as INI_ZONES, then one ZONES call per vertex with its index, then
